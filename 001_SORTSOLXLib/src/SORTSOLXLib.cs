@@ -461,9 +461,9 @@ namespace SORTSOLXLib {
         }
 
         public void Dispose() {
-            // Finalize is called directly, and SuppressFinalize then keeps the runtime from
-            // calling it a second time at collection.
-            this.Finalize();
+            // The finalizer's cleanup runs now, and SuppressFinalize then keeps the runtime from
+            // running it a second time at collection.
+            this.ReleaseSinks();
             global::System.GC.SuppressFinalize(this);
         }
     }
@@ -509,6 +509,20 @@ namespace SORTSOLXLib {
         [global::System.Runtime.CompilerServices.MethodImplAttribute((System.Runtime.CompilerServices.MethodImplOptions.InternalCall | global::System.Runtime.CompilerServices.MethodImplOptions.PreserveSig))]
         [global::System.Runtime.InteropServices.DispId(-552)]
         public virtual extern void AboutBox();
+
+        public virtual extern event SORTSOLXLib._DSortSolEvents_SortPercentageEventHandler SortPercentage;
+
+        public virtual extern event SORTSOLXLib._DSortSolEvents_MergePercentageEventHandler MergePercentage;
+
+        public virtual extern event SORTSOLXLib._DSortSolEvents_BeginSortPhaseEventHandler BeginSortPhase;
+
+        public virtual extern event SORTSOLXLib._DSortSolEvents_FinishSortPhaseEventHandler FinishSortPhase;
+
+        public virtual extern event SORTSOLXLib._DSortSolEvents_BeginMergePhaseEventHandler BeginMergePhase;
+
+        public virtual extern event SORTSOLXLib._DSortSolEvents_FinishMergePhaseEventHandler FinishMergePhase;
+
+        public virtual extern event SORTSOLXLib._DSortSolEvents_FinishedSortEventHandler FinishedSort;
     }
 
     [global::System.Runtime.InteropServices.ComImport()]
