@@ -34,14 +34,6 @@ Partial Public Class frmMain
 #End Region
 
     ''' <summary>
-    ''' Elapsed on a System.Timers.Timer is raised on a thread-pool thread unless
-    ''' SynchronizingObject is set, so its handler must marshal any control or form update through
-    ''' Invoke.
-    ''' </summary>
-    Dim Timer1 As New System.Timers.Timer
-
-
-    ''' <summary>
     ''' Long counts pass 2,147,483,647, where an Integer would overflow.
     ''' </summary>
     Dim m_ntotal As Long = 0

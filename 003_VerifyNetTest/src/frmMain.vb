@@ -120,7 +120,7 @@ Partial Public Class frmMain
     ''' Elapsed runs on a thread pool thread, so a handler that touches controls must marshal to the
     ''' UI thread with Invoke or BeginInvoke.
     ''' </summary>
-    Friend WithEvents Timer1 As System.Timers.Timer
+    Friend WithEvents Timer1 As New System.Timers.Timer
 
     ''' <summary>
     ''' Dim at class level makes these Private fields. Both start False, so neither exclude list
