@@ -398,7 +398,7 @@ saveinvalids:
                 Dim sName As String = "blank"
 
                 Dim sEmail As String = ""
-                sEmail = VerifyList(index).EmailAddress()
+                sEmail = VerifyList(index).EmailAddress
 
                 oMail.To.Add(New MailAddress(sName, sEmail))
                 oMail.Subject = "no subject"

@@ -123,7 +123,7 @@ Partial Public Class frmMain
         Me.BarManager1.DockControls.Add(Me.barDockControlLeft)
         Me.BarManager1.DockControls.Add(Me.barDockControlRight)
         Me.BarManager1.Form = Me
-        Me.BarManager1.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.BarSubItem1, Me.BarButtonItem3, Me.BarButtonItem6, Me.BarSubItem2, Me.BarButtonItem7, Me.BarButtonItem8, Me.BarButtonItem9, Me.mnuCheckOne, Me.BarSubItem3, Me.BarButtonItem4, Me.BarButtonItem10, Me.BarButtonItem31, Me.BarButtonItem32, Me.BarSubItem6, Me.mnuThemeTheAsphaltWorld, Me.mnuThemeiMaginary, Me.mnuThemeBlack, Me.mnuThemeBlue, Me.mnuThemeOffice2007Silver, Me.mnuThemeOffice2007Black, Me.mnuThemeOffice2007Blue, Me.mnuThemeLilian, Me.mnuThemeCarmel, Me.BarSubItem7, Me.BarButtonItem35, Me.mnuHelpTips, Me.tbImport, Me.tbSave, Me.tbStart, Me.tbStop, Me.tbReset, Me.tbPrint, Me.tbLogs, Me.tbExclude, Me.tbCheck1, Me.tbSettings, Me.BarLargeButtonItem15, Me.tbHelp, Me.tbHome, Me.tbExit, Me.sbPanel1, Me.sbCheckedEmails, Me.sbValidEmails, Me.sbInvalidEmails, Me.ProgressBarStatusBar})
+        Me.BarManager1.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.BarSubItem1, Me.BarButtonItem3, Me.BarButtonItem9, Me.BarSubItem3, Me.mnuCheckOne, Me.BarButtonItem32, Me.BarButtonItem35, Me.BarButtonItem31, Me.BarButtonItem4, Me.BarSubItem2, Me.BarButtonItem10, Me.BarSubItem6, Me.mnuThemeTheAsphaltWorld, Me.mnuThemeiMaginary, Me.mnuThemeBlack, Me.mnuThemeBlue, Me.mnuThemeOffice2007Silver, Me.mnuThemeOffice2007Black, Me.mnuThemeOffice2007Blue, Me.mnuThemeLilian, Me.mnuThemeCarmel, Me.BarSubItem7, Me.BarButtonItem6, Me.mnuHelpTips, Me.BarButtonItem7, Me.BarButtonItem8, Me.tbImport, Me.tbSave, Me.tbStart, Me.tbStop, Me.tbReset, Me.tbPrint, Me.tbLogs, Me.tbExclude, Me.tbCheck1, Me.tbSettings, Me.BarLargeButtonItem15, Me.tbHelp, Me.tbHome, Me.tbExit, Me.sbPanel1, Me.sbCheckedEmails, Me.sbValidEmails, Me.sbInvalidEmails, Me.ProgressBarStatusBar})
         Me.BarManager1.MainMenu = Me.Bar1
         Me.BarManager1.MaxItemId = 45
         Me.BarManager1.RepositoryItems.AddRange(New DevExpress.XtraEditors.Repository.RepositoryItem() {Me.RepositoryItemProgressBar1})
@@ -135,7 +135,7 @@ Partial Public Class frmMain
         Me.Bar1.DockCol = 0
         Me.Bar1.DockRow = 0
         Me.Bar1.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
-        Me.Bar1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.BarSubItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.BarSubItem2), New DevExpress.XtraBars.LinkPersistInfo(Me.BarSubItem3), New DevExpress.XtraBars.LinkPersistInfo(Me.BarSubItem6), New DevExpress.XtraBars.LinkPersistInfo(Me.BarSubItem7)})
+        Me.Bar1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.BarSubItem1), New DevExpress.XtraBars.LinkPersistInfo(Me.BarSubItem3), New DevExpress.XtraBars.LinkPersistInfo(Me.BarSubItem2), New DevExpress.XtraBars.LinkPersistInfo(Me.BarSubItem6), New DevExpress.XtraBars.LinkPersistInfo(Me.BarSubItem7)})
         Me.Bar1.OptionsBar.MultiLine = True
         Me.Bar1.OptionsBar.UseWholeRow = True
         Me.Bar1.Text = "Main menu"
@@ -144,7 +144,7 @@ Partial Public Class frmMain
         '
         Me.BarSubItem1.Caption = "File"
         Me.BarSubItem1.Id = 0
-        Me.BarSubItem1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem3), New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem6, True)})
+        Me.BarSubItem1.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem3), New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem9, True)})
         Me.BarSubItem1.Name = "BarSubItem1"
         '
         'BarButtonItem3
@@ -155,32 +155,32 @@ Partial Public Class frmMain
         '
         'BarButtonItem6
         '
-        Me.BarButtonItem6.Caption = "Exit"
+        Me.BarButtonItem6.Caption = "Help"
         Me.BarButtonItem6.Id = 2
         Me.BarButtonItem6.Name = "BarButtonItem6"
         '
         'BarSubItem2
         '
-        Me.BarSubItem2.Caption = "Verify"
+        Me.BarSubItem2.Caption = "Logs"
         Me.BarSubItem2.Id = 3
-        Me.BarSubItem2.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem7), New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem8), New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem9), New DevExpress.XtraBars.LinkPersistInfo(Me.mnuCheckOne, True)})
+        Me.BarSubItem2.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem10)})
         Me.BarSubItem2.Name = "BarSubItem2"
         '
         'BarButtonItem7
         '
-        Me.BarButtonItem7.Caption = "Start"
+        Me.BarButtonItem7.Caption = "Visit Home Page"
         Me.BarButtonItem7.Id = 4
         Me.BarButtonItem7.Name = "BarButtonItem7"
         '
         'BarButtonItem8
         '
-        Me.BarButtonItem8.Caption = "Stop"
+        Me.BarButtonItem8.Caption = "Register..."
         Me.BarButtonItem8.Id = 5
         Me.BarButtonItem8.Name = "BarButtonItem8"
         '
         'BarButtonItem9
         '
-        Me.BarButtonItem9.Caption = "Reset"
+        Me.BarButtonItem9.Caption = "Exit"
         Me.BarButtonItem9.Id = 6
         Me.BarButtonItem9.Name = "BarButtonItem9"
         '
@@ -194,7 +194,7 @@ Partial Public Class frmMain
         '
         Me.BarSubItem3.Caption = "Tools"
         Me.BarSubItem3.Id = 8
-        Me.BarSubItem3.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem4), New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem10), New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem31, True), New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem32)})
+        Me.BarSubItem3.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.mnuCheckOne), New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem32), New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem35), New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem31, True), New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem4)})
         Me.BarSubItem3.Name = "BarSubItem3"
         '
         'BarButtonItem4
@@ -205,19 +205,19 @@ Partial Public Class frmMain
         '
         'BarButtonItem10
         '
-        Me.BarButtonItem10.Caption = "Exclude Lists..."
+        Me.BarButtonItem10.Caption = "View Current Verified Results"
         Me.BarButtonItem10.Id = 10
         Me.BarButtonItem10.Name = "BarButtonItem10"
         '
         'BarButtonItem31
         '
-        Me.BarButtonItem31.Caption = "Whois Lookup..."
+        Me.BarButtonItem31.Caption = "Exclude Lists..."
         Me.BarButtonItem31.Id = 11
         Me.BarButtonItem31.Name = "BarButtonItem31"
         '
         'BarButtonItem32
         '
-        Me.BarButtonItem32.Caption = "Email List Utility..."
+        Me.BarButtonItem32.Caption = "Whois Lookup..."
         Me.BarButtonItem32.Id = 12
         Me.BarButtonItem32.Name = "BarButtonItem32"
         '
@@ -287,12 +287,12 @@ Partial Public Class frmMain
         '
         Me.BarSubItem7.Caption = "Help"
         Me.BarSubItem7.Id = 23
-        Me.BarSubItem7.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem35), New DevExpress.XtraBars.LinkPersistInfo(Me.mnuHelpTips)})
+        Me.BarSubItem7.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem6), New DevExpress.XtraBars.LinkPersistInfo(Me.mnuHelpTips), New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem7, True), New DevExpress.XtraBars.LinkPersistInfo(Me.BarButtonItem8)})
         Me.BarSubItem7.Name = "BarSubItem7"
         '
         'BarButtonItem35
         '
-        Me.BarButtonItem35.Caption = "Help"
+        Me.BarButtonItem35.Caption = "Email List Utility..."
         Me.BarButtonItem35.Id = 24
         Me.BarButtonItem35.Name = "BarButtonItem35"
         '
