@@ -1,8 +1,8 @@
 // A stand-in for the DevExpress v6.2 WinForms suite (DevExpress.XtraEditors and .Repository),
 // written from the project's calls: the form, the button with an image list, and the editors that
 // a BarEditItem shows.
-using System;
 using System.ComponentModel;
+using System.Drawing;
 using System.Windows.Forms;
 using DevExpress.LookAndFeel;
 using DevExpress.Utils;
@@ -32,7 +32,13 @@ namespace DevExpress.XtraEditors
         public AppearanceObject Appearance { get; } = new AppearanceObject(null);
 
         // The designer may fill the image collection after it sets the button.
-        protected override void OnCreateControl() { ShowImage(); base.OnCreateControl(); }
+        protected override void OnCreateControl()
+        {
+            ShowImage();
+            if (Appearance.TextOptions.HAlignment != HorzAlignment.Default)
+                TextAlign = Appearance.TextOptions.HAlignment == HorzAlignment.Near ? ContentAlignment.MiddleLeft : ContentAlignment.MiddleRight;
+            base.OnCreateControl();
+        }
 
         void ShowImage() { Image = ImageCollection.GetImage(imageList, imageIndex); }
     }

@@ -255,6 +255,8 @@ namespace DevExpress.XtraTreeList
             }
             foreach (var c in Columns.List) c.GridColumn.HeaderCell.SortGlyphDirection = SortOrder.None;
             column.GridColumn.HeaderCell.SortGlyphDirection = up ? SortOrder.Ascending : SortOrder.Descending;
+            var focused = rows.IndexOf(FocusedNode);
+            if (focused >= 0) grid.CurrentCell = grid[e.ColumnIndex, focused];
             grid.Invalidate();
         }
 
@@ -283,9 +285,19 @@ namespace DevExpress.XtraTreeList
             document.PrintPage += (s, e) =>
             {
                 var columns = Columns.List.Where(c => c.GridColumn.Visible).ToList();
-                var page = e.MarginBounds;
-                float scale = Math.Min(1f, page.Width / (float)Math.Max(1, columns.Sum(c => c.Width)));
-                float line = Font.GetHeight(e.Graphics) + 4, y = page.Top;
+                // On the printer in points (Mono's printer graphics draw text in points whatever the
+                // page unit), in the preview in hundredths of an inch as the margins are.
+                float unit = 1f;
+                if (!document.PrintController.IsPreview)
+                {
+                    e.Graphics.PageUnit = GraphicsUnit.Point;
+                    unit = 0.72f;
+                }
+                var m = e.MarginBounds;
+                var page = new RectangleF(m.X * unit, m.Y * unit, m.Width * unit, m.Height * unit);
+                // Column widths are screen pixels (1/96 inch), narrowed to fit the page.
+                float scale = Math.Min(unit * 100 / 96, page.Width / Math.Max(1, columns.Sum(c => c.Width)));
+                float line = Font.GetHeight(e.Graphics) + 2, y = page.Top;
                 using (var bold = new Font(Font, FontStyle.Bold))
                 using (var format = new StringFormat(StringFormatFlags.NoWrap) { Trimming = StringTrimming.EllipsisCharacter })
                 {
