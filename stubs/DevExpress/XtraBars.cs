@@ -141,6 +141,8 @@ namespace DevExpress.XtraBars
 
     public class BarItem : Component
     {
+        // Stands for an image the collection lacks (missing art), so the link keeps its place.
+        static readonly Image Blank = new Bitmap(16, 16);
         BarManager manager;
         readonly List<ToolStripItem> links = new List<ToolStripItem>();
         string caption = "", hint = "";
@@ -181,7 +183,7 @@ namespace DevExpress.XtraBars
             link.ToolTipText = hint;
             link.Enabled = enabled;
             link.Available = visibility != BarItemVisibility.Never;
-            link.Image = ImageCollection.GetImage(manager.Images, imageIndex);
+            link.Image = ImageCollection.GetImage(manager.Images, imageIndex) ?? (imageIndex >= 0 ? Blank : null);
             if (link is ToolStripMenuItem || link is ToolStripControlHost) return;
             var style = (BarItemPaintStyle)link.Tag;
             link.DisplayStyle = link.Image == null ? ToolStripItemDisplayStyle.Text

@@ -195,8 +195,13 @@ namespace DevExpress.XtraTreeList
             Changed();
         }
 
-        public void BeginUpdate() { updates++; }
-        public void EndUpdate() { if (updates > 0) updates--; Changed(); }
+        public void BeginUpdate() { lock (Nodes.List) updates++; }
+
+        public void EndUpdate()
+        {
+            lock (Nodes.List) if (updates > 0) updates--;
+            Changed();
+        }
 
         TreeListNode NodeAt(int row)
         {
