@@ -36,10 +36,15 @@ Public Class TextPrint
         Dim iFitted, iLines As Integer
         Dim sPage As String = sText.Substring(iFrom, Math.Min(iTo, sText.Length) - iFrom)
         Dim oFormat As New StringFormat(StringFormatFlags.LineLimit)
-        ' Measured and drawn in points: Mono's printer graphics draw text in points whatever the
-        ' page unit. MarginBounds is in hundredths of an inch.
-        e.Graphics.PageUnit = GraphicsUnit.Point
-        Dim rArea As New RectangleF(e.MarginBounds.X * 0.72F, e.MarginBounds.Y * 0.72F, e.MarginBounds.Width * 0.72F, e.MarginBounds.Height * 0.72F)
+        ' On a printer (more dots per inch than a preview's screen image) measured and drawn in
+        ' points: Mono's printer graphics draw text in points whatever the page unit. Else in
+        ' hundredths of an inch, as MarginBounds is.
+        Dim fUnit As Single = 1
+        If e.Graphics.DpiX > 96 Then
+            e.Graphics.PageUnit = GraphicsUnit.Point
+            fUnit = 0.72F
+        End If
+        Dim rArea As New RectangleF(e.MarginBounds.X * fUnit, e.MarginBounds.Y * fUnit, e.MarginBounds.Width * fUnit, e.MarginBounds.Height * fUnit)
         e.Graphics.MeasureString(sPage, oFont, rArea.Size, oFormat, iFitted, iLines)
         If iFitted < 1 Then iFitted = 1
         e.Graphics.DrawString(sPage.Substring(0, iFitted), oFont, Brushes.Black, rArea, oFormat)
