@@ -62,6 +62,8 @@ Public Class StartTests
             Assert.Equal(28, main.lstCharset.Items.Count)
             Assert.True(main.mnuThemeLilian.Checked)
             Assert.False(main.mnuThemeOffice2007Blue.Checked)
+            ' DisableSorting finds the columns by these field names, in the order UpdateStats fills.
+            Assert.Same(main.lvVerifyResults.Columns(4), main.lvVerifyResults.Columns("Time Finished"))
             ' Nothing to verify yet.
             Assert.False(main.tbStart.Enabled)
         Finally
