@@ -183,6 +183,9 @@ namespace DevExpress.XtraBars
             link.ToolTipText = hint;
             link.Enabled = enabled;
             link.Available = visibility != BarItemVisibility.Never;
+            // Mono leaves a hosted control (the progress bar) on screen when its item goes.
+            var host = link as ToolStripControlHost;
+            if (host != null) host.Control.Visible = link.Available;
             link.Image = ImageCollection.GetImage(manager.Images, imageIndex) ?? (imageIndex >= 0 ? Blank : null);
             if (link is ToolStripMenuItem || link is ToolStripControlHost) return;
             var style = (BarItemPaintStyle)link.Tag;

@@ -160,13 +160,13 @@ namespace DevExpress.XtraTreeList
         public void BeginInit() { }
         public void EndInit() { }
 
-        /// <summary>Adds a row of values (one a column); the grid is flat, so the parent is not used.</summary>
+        /// <summary>Adds a row of a copy of the values (one a column); the grid is flat, so the parent is not used.</summary>
         public TreeListNode AppendNode(object nodeData, TreeListNode parentNode)
         {
             TreeListNode node;
             lock (Nodes.List)
             {
-                node = new TreeListNode(nextId++, nodeData as object[] ?? new[] { nodeData });
+                node = new TreeListNode(nextId++, (object[])(nodeData as object[] ?? new[] { nodeData }).Clone());
                 Nodes.List.Add(node);
                 rows.Add(node);
             }
