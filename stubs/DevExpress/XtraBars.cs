@@ -194,7 +194,6 @@ namespace DevExpress.XtraBars
                 : ToolStripItemDisplayStyle.Image;
         }
 
-
         /// <summary>Shows a property's new value on every link, on the form's thread.</summary>
         protected void Changed()
         {
@@ -285,7 +284,6 @@ namespace DevExpress.XtraBars
         internal override void Show(ToolStripItem link)
         {
             base.Show(link);
-            link.DisplayStyle = ToolStripItemDisplayStyle.ImageAndText;
             link.TextAlign = TextAlignment == StringAlignment.Near ? ContentAlignment.MiddleLeft
                 : TextAlignment == StringAlignment.Far ? ContentAlignment.MiddleRight : ContentAlignment.MiddleCenter;
             var label = link as ToolStripStatusLabel;
@@ -299,7 +297,6 @@ namespace DevExpress.XtraBars
         object editValue;
         public RepositoryItem Edit { get; set; }
         public bool AutoFillWidth { get; set; }
-        public int Width { get; set; }
         public object EditValue { get { return editValue; } set { editValue = value; Changed(); } }
 
         internal override ToolStripItem NewLink(Place place)
@@ -316,7 +313,6 @@ namespace DevExpress.XtraBars
                 progress.Value = editValue == null ? 0 : Math.Max(0, Math.Min(100, Convert.ToInt32(editValue)));
             else
                 link.Text = Convert.ToString(editValue);
-            if (Width > 0) link.Width = Width;
         }
     }
 }

@@ -18,10 +18,9 @@ namespace DevExpress.XtraTreeList.Nodes
     public class TreeListNode
     {
         internal readonly object[] Values;
-        public int Id { get; }
         public object Tag { get; set; }
 
-        internal TreeListNode(int id, object[] values) { Id = id; Values = values; }
+        internal TreeListNode(object[] values) { Values = values; }
 
         internal object GetValue(int column) { return column < Values.Length ? Values[column] : null; }
     }
@@ -134,7 +133,7 @@ namespace DevExpress.XtraTreeList
         };
         // Rows in the order shown (sorted by a column header click); Nodes keeps the order added.
         readonly List<TreeListNode> rows = new List<TreeListNode>();
-        int nextId, updates;
+        int updates;
         bool syncing;
 
         public TreeListColumnCollection Columns { get; }
@@ -166,7 +165,7 @@ namespace DevExpress.XtraTreeList
             TreeListNode node;
             lock (Nodes.List)
             {
-                node = new TreeListNode(nextId++, (object[])(nodeData as object[] ?? new[] { nodeData }).Clone());
+                node = new TreeListNode((object[])(nodeData as object[] ?? new[] { nodeData }).Clone());
                 Nodes.List.Add(node);
                 rows.Add(node);
             }
