@@ -19,7 +19,10 @@ Public Class DialogClassTests
         Dim pdfDir As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
         Dim before As New List(Of String)
         If Directory.Exists(pdfDir) Then before.AddRange(Directory.GetFiles(pdfDir, "*.pdf"))
+        ' Other tests may print at the same time: this job's PDF is the one that holds the token.
+        Dim token As String = Guid.NewGuid().ToString("N")
         Dim lines As New List(Of String)
+        lines.Add(token)
         For i As Integer = 1 To 300
             lines.Add("Line " & i & " of the server log")
         Next
@@ -29,19 +32,20 @@ Public Class DialogClassTests
         AddHandler doc.PrintPage, Sub(s, e) printed += 1
         doc.Print()
 
-        ' CUPS writes the job to ~/PDF a little later; wait until the new file reads as a whole PDF.
-        Dim info As String = Nothing, pdf As String = Nothing
+        ' CUPS writes the job to ~/PDF a little later; wait until it reads as a whole PDF.
+        Dim pdf As String = Nothing, pdfText As String = Nothing
         For t As Integer = 1 To 120
             Threading.Thread.Sleep(500)
             If Not Directory.Exists(pdfDir) Then Continue For
             For Each f As String In Directory.GetFiles(pdfDir, "*.pdf")
-                If Not before.Contains(f) Then pdf = f
+                If before.Contains(f) Then Continue For
+                Dim text As String = Poppler("pdftotext", """" & f & """ -")
+                If text IsNot Nothing AndAlso text.Contains(token) Then pdf = f : pdfText = text
             Next
-            If pdf IsNot Nothing Then info = Poppler("pdfinfo", """" & pdf & """")
-            If info IsNot Nothing Then Exit For
+            If pdf IsNot Nothing Then Exit For
         Next
-        Assert.NotNull(info)
-        Dim pdfText As String = Poppler("pdftotext", """" & pdf & """ -")
+        Assert.NotNull(pdf)
+        Dim info As String = Poppler("pdfinfo", """" & pdf & """")
         File.Delete(pdf)
 
         Dim pages As Integer = CInt(System.Text.RegularExpressions.Regex.Match(info, "Pages:\s+(\d+)").Groups(1).Value)
