@@ -29,8 +29,8 @@ Public Class TextPrint
 
     ''' <summary>
     ''' Draws the whole lines of sText(iFrom ... iTo - 1) that fit within the page margins and
-    ''' returns the index after the last character drawn. At least one character is drawn, so
-    ''' printing always ends.
+    ''' returns the index after the last character drawn. At least one character is drawn while
+    ''' any is left, so printing always ends.
     ''' </summary>
     Friend Shared Function DrawPage(ByVal sText As String, ByVal iFrom As Integer, ByVal iTo As Integer, ByVal oFont As Font, ByVal e As PrintPageEventArgs) As Integer
         Dim iFitted, iLines As Integer
@@ -46,7 +46,7 @@ Public Class TextPrint
         End If
         Dim rArea As New RectangleF(e.MarginBounds.X * fUnit, e.MarginBounds.Y * fUnit, e.MarginBounds.Width * fUnit, e.MarginBounds.Height * fUnit)
         e.Graphics.MeasureString(sPage, oFont, rArea.Size, oFormat, iFitted, iLines)
-        If iFitted < 1 Then iFitted = 1
+        If iFitted < 1 Then iFitted = Math.Min(1, sPage.Length)
         e.Graphics.DrawString(sPage.Substring(0, iFitted), oFont, Brushes.Black, rArea, oFormat)
         Return iFrom + iFitted
     End Function
