@@ -733,11 +733,10 @@ Err_Proc:
             msMXServer = msMxRecords(0)
             If mbShowRealTimeServerLog Then RaiseEvent ServerLog(False, "Connecting to: " & msMxRecords(0))
             AddToSessionLog("Connecting to: " & msMxRecords(0))
-            oSMTP.Connect(msMxRecords(0), miPort)
-
-            ' This is set after Connect is called, but the greeting is only handled when
-            ' DataArrived fires, which then finds ConnectOK.
+            ' Set before Connect: DataArrived may handle the greeting on the socket's thread
+            ' before Connect returns.
             iCommandID = SMTPCommands.ConnectOK
+            oSMTP.Connect(msMxRecords(0), miPort)
 
             Exit Sub
         Else
