@@ -24,7 +24,7 @@ Public Class EmailListUtilityTests
 
     ''' <summary>Runs act and returns the texts of the message boxes it showed, closing each as it
     ''' shows (Mono's message box form keeps its text in msgbox_text).</summary>
-    Private Shared Function Messages(ByVal act As Action) As String()
+    Friend Shared Function Messages(ByVal act As Action) As String()
         Dim shown As New List(Of String)
         Using watch As New Timer With {.Interval = 50}
             AddHandler watch.Tick, Sub()

@@ -93,7 +93,7 @@ L0:
 
     End Sub
     'open full file path in tooltip
-    Private Sub lvEmailAddressFiles_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub lvEmailAddressFiles_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvEmailAddressFiles.SelectedIndexChanged
         On Error Resume Next
         For i As Int16 = 0 To lvEmailAddressFiles.Items.Count
             If lvEmailAddressFiles.Items(i).Selected = True Then
