@@ -95,7 +95,7 @@ Public Class frmImport
         Call LoadRecords()
     End Sub
 
-    Private Sub optOther_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optOther.CheckedChanged
+    Private Sub optOther_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optOther.CheckedChanged, txtOtherDelimiter.TextChanged
         On Error Resume Next
         If optOther.Checked Then
             txtOtherDelimiter.Enabled = True
@@ -104,7 +104,8 @@ Public Class frmImport
             txtOtherDelimiter.Text = ""
         End If
         ' Cleared so LoadRecords rebuilds the column choices for the new delimiter. The handler
-        ' runs both for the option that gains the check and for the one that loses it.
+        ' runs both for the option that gains the check and for the one that loses it, and for
+        ' each change of the typed delimiter.
         lstColumns.Items.Clear()
         Call LoadRecords()
     End Sub

@@ -262,13 +262,14 @@ saveinvalids:
             ' Lists are cleared first so reloading replaces their contents instead of adding to
             ' them.
             RemoveWordList.Clear()
-            If File.Exists(Application.StartupPath & "\rwords.txt") = False Then Exit Sub
-
-            Dim objStreamReader As New StreamReader(Application.StartupPath & "\rwords.txt", False)
-            While objStreamReader.Peek <> -1
-                RemoveWordList.Add(objStreamReader.ReadLine)
-            End While
-            objStreamReader.Close()
+            ' Without a word list the domain list below still loads.
+            If File.Exists(Application.StartupPath & "\rwords.txt") Then
+                Dim objStreamReader As New StreamReader(Application.StartupPath & "\rwords.txt", False)
+                While objStreamReader.Peek <> -1
+                    RemoveWordList.Add(objStreamReader.ReadLine)
+                End While
+                objStreamReader.Close()
+            End If
 
         Catch ex As Exception
             MsgBox(ex.ToString)
