@@ -17,7 +17,8 @@ Class Program
         Application.EnableVisualStyles()
         Application.SetCompatibleTextRenderingDefault(False)
 
-        tsTheme = GetSetting("PowerEmailVerifier", "Settings", "Theme", "Carmel")
+        ' LoadTheme's default too, so the skin at first start is the one its theme item checks.
+        tsTheme = GetSetting("PowerEmailVerifier", "Settings", "Theme", "Office 2007 Blue")
 
         mainForm = New frmMain
 

@@ -20,16 +20,17 @@ Public Class clsBrowseForFolder
     Private mStartLocation As System.Windows.Forms.Design.FolderNameEditor.FolderBrowserFolder
     Private mDescription As String
     Private mFilename As String
-    Private dlgFolder As New System.Windows.Forms.Design.FolderNameEditor.FolderBrowser
+    ' Mono leaves FolderNameEditor.FolderBrowser.ShowDialog unimplemented: the folder dialog browses instead.
+    Private dlgFolder As New System.Windows.Forms.FolderBrowserDialog
 
     Public Sub ShowDialog()
         With dlgFolder
             .Description = mDescription
-            .Style = mStyle
-            .StartLocation = mStartLocation
+            ' The start folders are the shell's folder ids, as SpecialFolder's are; the dialog has no style.
+            .RootFolder = CType(mStartLocation, Environment.SpecialFolder)
             .ShowDialog()
             ' Filename is assigned only here, so it stays Nothing until ShowDialog has run.
-            mFilename = .DirectoryPath
+            mFilename = .SelectedPath
         End With
     End Sub
 

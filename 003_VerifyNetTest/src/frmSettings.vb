@@ -149,7 +149,7 @@ Public Class frmSettings
         End If
 
         SaveSetting("PowerEmailVerifier", "Settings", "TimeOut", Me.TimeOutSetting.Text)
-        SaveSetting("PowerEmailVerifier", "Settings", "SmtpTO", Me.SmtpTimeOut.Text)
+        SaveSetting("PowerEmailVerifier", "Settings", "SmtpTo", Me.SmtpTimeOut.Text)
 
         'save threads to use
         SaveSetting("PowerEmailVerifier", "Settings", "Threads", Me.ThreadsToUse.Value)
@@ -199,7 +199,6 @@ Public Class frmSettings
         End If
         Me.TimeOutSetting.Text = GetSetting("PowerEmailVerifier", "Settings", "TimeOut", "5")
 
-        ' Registry value names are case-insensitive, so this reads the value written as "SmtpTO".
         Me.SmtpTimeOut.Text = GetSetting("PowerEmailVerifier", "Settings", "SmtpTo", "30")
 
         ' No Maximum is set in the designer, so the control keeps the NumericUpDown default of
