@@ -5,22 +5,10 @@ Imports Verify_Net_Test
 ''' <summary>The classes that the dialogs of Verify_Net_Test print, find and register with.</summary>
 Public Class DialogClassTests
 
-    ''' <summary>Runs pdfinfo or pdftotext (poppler-utils) on a file and returns what it prints.</summary>
-    Private Shared Function Poppler(ByVal tool As String, ByVal args As String) As String
-        Dim p As Process = Process.Start(New ProcessStartInfo(tool, args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
-        Dim output As String = p.StandardOutput.ReadToEnd()
-        p.WaitForExit()
-        If p.ExitCode <> 0 Then Return Nothing
-        Return output
-    End Function
-
     <Fact>
     Public Sub TextPrintPrintsALongTextOverSeveralPdfPages()
-        Dim pdfDir As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
-        Dim before As New List(Of String)
-        If Directory.Exists(pdfDir) Then before.AddRange(Directory.GetFiles(pdfDir, "*.pdf"))
-        ' Other tests may print at the same time: this job's PDF is the one that holds the token.
-        Dim token As String = Guid.NewGuid().ToString("N")
+        ' Digits only: the PDF's text would give "ff" or "fi" as one ligature.
+        Dim token As String = "p" & (Now.Ticks Mod 10000000000L).ToString("D10")
         Dim lines As New List(Of String)
         lines.Add(token)
         For i As Integer = 1 To 300
@@ -30,27 +18,10 @@ Public Class DialogClassTests
         doc.Font = New Font("Tahoma", 9)
         Dim printed As Integer = 0
         AddHandler doc.PrintPage, Sub(s, e) printed += 1
-        doc.Print()
 
-        ' CUPS writes the job to ~/PDF a little later; wait until it reads as a whole PDF.
-        Dim pdf As String = Nothing, pdfText As String = Nothing
-        For t As Integer = 1 To 120
-            Threading.Thread.Sleep(500)
-            If Not Directory.Exists(pdfDir) Then Continue For
-            For Each f As String In Directory.GetFiles(pdfDir, "*.pdf")
-                If before.Contains(f) Then Continue For
-                Dim text As String = Poppler("pdftotext", """" & f & """ -")
-                If text IsNot Nothing AndAlso text.Contains(token) Then pdf = f : pdfText = text
-            Next
-            If pdf IsNot Nothing Then Exit For
-        Next
-        Assert.NotNull(pdf)
-        Dim info As String = Poppler("pdfinfo", """" & pdf & """")
-        File.Delete(pdf)
-
-        Dim pages As Integer = CInt(System.Text.RegularExpressions.Regex.Match(info, "Pages:\s+(\d+)").Groups(1).Value)
-        Assert.True(pages > 1, "pages: " & pages)
-        Assert.Equal(printed, pages)
+        Dim pdfText As String = DialogJobTests.Printed(token, AddressOf doc.Print)
+        Assert.True(printed > 1, "pages: " & printed)
+        Assert.Equal(printed, pdfText.Split(ChrW(12)).Length - 1)
         Assert.Contains("Line 1 of", pdfText)
         Assert.Contains("Line 300 of", pdfText)
     End Sub

@@ -222,23 +222,6 @@ Public Class VerifyJobTests
         End Using
     End Sub
 
-    ''' <summary>Waits for the PDF that the CUPS PDF printer writes (into the home folder of the
-    ''' job's user, whatever HOME says) holding marker; gives its text and deletes it.</summary>
-    Private Shared Function PdfText(marker As String) As String
-        Dim home As String = File.ReadAllLines("/etc/passwd").Select(Function(l) l.Split(":"c)).First(Function(f) f(0) = Environment.UserName)(5)
-        Dim dir As String = Path.Combine(home, "PDF")
-        For t As Integer = 1 To 120
-            Threading.Thread.Sleep(500)
-            For Each pdf As String In If(Directory.Exists(dir), Directory.GetFiles(dir, "*.pdf"), New String() {})
-                Dim p As Process = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
-                Dim text As String = p.StandardOutput.ReadToEnd()
-                p.WaitForExit()
-                If text.Contains(marker) Then File.Delete(pdf) : Return text
-            Next
-        Next
-        Return ""
-    End Function
-
     <Fact>
     Public Sub PrintPrintsTheSessionLogTheWhoisTextAndTheResults()
         ' Digits only: the PDF's text would give "ff" or "fi" as one ligature.
@@ -246,14 +229,11 @@ Public Class VerifyJobTests
         Using frm As New frmMain
             Verify(frm, token & "@verify.lan", "carol@" & token & ".lan")
             SelectRow(frm, token & "@verify.lan")
-            ClickMenu(frm, frm.tbPrint, frm.ToolStripMenuItem1)
-            Assert.Contains("S: 550 No such mailbox: " & token, PdfText("RCPT TO:<" & token))
+            Assert.Contains("S: 550 No such mailbox: " & token, DialogJobTests.Printed("RCPT TO:<" & token, Sub() ClickMenu(frm, frm.tbPrint, frm.ToolStripMenuItem1)))
             AllControls(frm.panelContainer1).OfType(Of TabControl)().Single().SelectedIndex = 1
             SelectRow(frm, "carol@" & token & ".lan")
-            ClickMenu(frm, frm.tbPrint, frm.ToolStripMenuItem2)
-            Assert.Contains("No match for", PdfText(token.ToUpperInvariant() & ".LAN"))
-            ClickMenu(frm, frm.tbPrint, frm.PrintVerifyLogToolStripMenuItem)
-            Dim results As String = PdfText("carol@" & token)
+            Assert.Contains("No match for", DialogJobTests.Printed(token.ToUpperInvariant() & ".LAN", Sub() ClickMenu(frm, frm.tbPrint, frm.ToolStripMenuItem2)))
+            Dim results As String = DialogJobTests.Printed("carol@" & token, Sub() ClickMenu(frm, frm.tbPrint, frm.PrintVerifyLogToolStripMenuItem))
             Assert.Contains("Email", results)
             Assert.Contains(token & "@verify.lan", results)
             ClickMenu(frm, frm.tbPrint, frm.PrintPreviewVerifyResultsToolStripMenuItem)
