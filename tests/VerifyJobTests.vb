@@ -21,7 +21,7 @@ Public Class VerifyJobTests
         Environment.SetEnvironmentVariable("EASENDMAIL_DNS", dns)
     End Sub
 
-    Private Shared Function AllControls(parent As Control) As IEnumerable(Of Control)
+    Friend Shared Function AllControls(parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function
 

@@ -40,7 +40,11 @@ Public Class CSVLogViewer
     End Sub
 
     Private Sub mnuPrintPreview_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles mnuPrintPreview.ItemClick
+        ' Mono's preview leaves its own print controller on the document, so a later Print would
+        ' only preview again; the document gets its controller back.
+        Dim controller As System.Drawing.Printing.PrintController = PrintDocument1.PrintController
         PrintPreviewDialog1.ShowDialog()
+        PrintDocument1.PrintController = controller
     End Sub
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
@@ -205,10 +209,13 @@ Public Class CSVLogViewer
     End Sub
 
     Private Sub tbUndo_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tbUndo.ItemClick
+        ' Mono's RichTextBox can throw from its undo list; the viewer stays open.
+        On Error Resume Next
         txtTextMessage.Undo()
     End Sub
 
     Private Sub tbRedo_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tbRedo.ItemClick
+        On Error Resume Next
         txtTextMessage.Redo()
     End Sub
 

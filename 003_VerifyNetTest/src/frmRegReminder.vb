@@ -17,6 +17,7 @@ Public Class frmRegReminder
         If Me.Opacity = 0 Then
             ' Set before Close so the Closing handler lets this close through.
             blnClose = True
+            Timer.Enabled = False
             Me.Close()
         End If
     End Sub
