@@ -32,15 +32,6 @@ Public Class DialogJobTests
         Directory.Delete(dir, True)
     End Sub
 
-    ''' <summary>Clicks the item's toolbar button or menu entry, as the user does.</summary>
-    Private Shared Sub Click(form As Form, item As DevExpress.XtraBars.BarItem)
-        Dim links As Func(Of ToolStripItemCollection, IEnumerable(Of ToolStripItem)) = Nothing
-        links = Function(items) items.Cast(Of ToolStripItem)().SelectMany(Function(i) {i}.Concat(If(TypeOf i Is ToolStripDropDownItem, links(CType(i, ToolStripDropDownItem).DropDownItems), {})))
-        ' The bars are tool strips on the form's dock controls.
-        form.Controls.Cast(Of Control)().SelectMany(Function(c) c.Controls.OfType(Of ToolStrip)()).SelectMany(Function(s) links(s.Items)) _
-            .First(Function(l) l.Text = item.Caption).PerformClick()
-    End Sub
-
     ''' <summary>Runs act; once a visible form that find picks shows, runs answer on it.</summary>
     Private Shared Sub Answer(find As Func(Of Form, Boolean), answer As Action(Of Form), act As Action)
         Using wait As New Timer With {.Interval = 100}
@@ -58,25 +49,14 @@ Public Class DialogJobTests
     ''' <summary>Opens the dialog T through the main window's item, runs use on it and closes it;
     ''' returns once it has faded out.</summary>
     Private Shared Sub InDialog(Of T As Form)(item As Func(Of frmMain, DevExpress.XtraBars.BarItem), use As Action(Of T))
-        Dim failure As Exception = Nothing
         Using main As New frmMain
             main.Show()
-            Answer(Function(f) TypeOf f Is T,
-                   Sub(dlg)
-                       ' An exception here would end in Mono's exception dialog.
-                       Try
-                           use(CType(dlg, T))
-                       Catch ex As Exception
-                           failure = ex
-                       End Try
-                       dlg.Close()
-                   End Sub, Sub() Click(main, item(main)))
+            ViewerJobTests.InForm(Of T)(Sub() ViewerJobTests.Press(main, item(main)), use)
         End Using
-        If failure IsNot Nothing Then Throw failure
     End Sub
 
     ''' <summary>Runs act, entering file in the file dialog it opens and accepting it.</summary>
-    Private Shared Sub Choose(dialog As FileDialog, file As String, act As Action)
+    Friend Shared Sub Choose(dialog As FileDialog, file As String, act As Action)
         Answer(Function(f) f.GetType().Name = "DialogForm",
                Sub(box)
                    CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog), ComboBox).Text = file
@@ -306,7 +286,7 @@ Public Class DialogJobTests
         Using main As New frmMain
             main.Show()
             For Each item As DevExpress.XtraBars.BarCheckItem In Themes(main)
-                Click(main, item)
+                ViewerJobTests.Press(main, item)
                 Assert.Equal(item.Caption & " / " & item.Caption, Shows(main))
             Next
         End Using
@@ -334,7 +314,7 @@ Public Class DialogJobTests
         Dim first As String = Nothing, second As String = Nothing
         Start(Sub(m)
                   first = Shows(m)
-                  Click(m, m.mnuThemeBlack)
+                  ViewerJobTests.Press(m, m.mnuThemeBlack)
               End Sub)
         Start(Sub(m) second = Shows(m))
 

@@ -40,10 +40,6 @@ Public Class ImportJobTests
         Next
     End Sub
 
-    Private Shared Function AllControls(parent As Control) As IEnumerable(Of Control)
-        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
-    End Function
-
     ''' <summary>Clicks the item's toolbar button, as the user does, and answers each window that
     ''' opens meanwhile once: the file dialog takes the file that is set, an input box the next
     ''' typed text, a message box Yes; any other goes to answer. Answers run after the tick, so
@@ -60,7 +56,7 @@ Public Class ImportJobTests
                                                    shown.Add(CStr(dlg.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dlg)))
                                                    dlg.DialogResult = DialogResult.Yes
                                                ElseIf dlg.GetType() Is GetType(Form) Then
-                                                   AllControls(dlg).OfType(Of TextBox)().Single().Text = typed.Dequeue()
+                                                   VerifyJobTests.AllControls(dlg).OfType(Of TextBox)().Single().Text = typed.Dequeue()
                                                    dlg.AcceptButton.PerformClick()
                                                Else
                                                    answer(dlg)
@@ -77,8 +73,7 @@ Public Class ImportJobTests
                                        Next
                                    End Sub
             watch.Start()
-            AllControls(frm).OfType(Of ToolStrip)().Where(Function(s) Not TypeOf s Is MenuStrip) _
-                .SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)()).First(Function(b) b.Text = item.Caption).PerformClick()
+            ViewerJobTests.Press(frm, item)
         End Using
         If failure IsNot Nothing Then Throw New Exception("answering a dialog failed", failure)
     End Sub

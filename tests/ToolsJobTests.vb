@@ -22,36 +22,6 @@ Public Class ToolsJobTests
         Next
     End Sub
 
-    Private Shared Function Links(items As ToolStripItemCollection) As IEnumerable(Of ToolStripItem)
-        Return items.Cast(Of ToolStripItem)().SelectMany(Function(i) {i}.Concat(If(TypeOf i Is ToolStripDropDownItem, Links(CType(i, ToolStripDropDownItem).DropDownItems), {})))
-    End Function
-
-    Private Shared Function Strips(parent As Control) As IEnumerable(Of ToolStrip)
-        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) If(TypeOf c Is ToolStrip, {CType(c, ToolStrip)}, Strips(c)))
-    End Function
-
-    ''' <summary>Clicks the item's link (toolbar button or menu entry) on the form, as the user does.</summary>
-    Private Shared Sub Click(form As Form, item As DevExpress.XtraBars.BarItem)
-        Strips(form).SelectMany(Function(s) Links(s.Items)).First(Function(l) l.Text = item.Caption).PerformClick()
-    End Sub
-
-    ''' <summary>Runs act, entering file in the file dialog it opens and accepting it.</summary>
-    Private Shared Sub Choose(dialog As FileDialog, file As String, act As Action)
-        Using answer As New Timer With {.Interval = 100}
-            AddHandler answer.Tick, Sub()
-                                        Dim box As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible)
-                                        If box Is Nothing Then Return
-                                        answer.Stop()
-                                        CType(GetType(FileDialog).GetField("fileNameComboBox", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog), ComboBox).Text = file
-                                        box.AcceptButton.PerformClick()
-                                    End Sub
-            answer.Start()
-            act()
-        End Using
-    End Sub
-
-    ''' <summary>Opens the utility through Tools, "Email List Utility...", runs use on it and leaves by
-    ''' its Exit button; returns once the window has faded out and closed.</summary>
     Private Shared Sub InTools(use As Action(Of frmTools))
         Dim failure As Exception = Nothing, tools As frmTools = Nothing
         Using main As New frmMain, wait As New Timer With {.Interval = 100}
@@ -65,10 +35,10 @@ Public Class ToolsJobTests
                                       Catch ex As Exception
                                           failure = ex
                                       End Try
-                                      Click(tools, tools.tbExit)
+                                      ViewerJobTests.Press(tools, tools.tbExit)
                                   End Sub
             wait.Start()
-            Click(main, main.BarButtonItem35)
+            ViewerJobTests.Press(main, main.BarButtonItem35)
         End Using
         ' The main window leaves the closed dialog undisposed; its finalizer would touch WinForms at unload.
         tools.Dispose()
@@ -76,7 +46,7 @@ Public Class ToolsJobTests
     End Sub
 
     Private Shared Function Process(tools As frmTools) As String()
-        Return EmailListUtilityTests.Messages(Sub() Click(tools, tools.tbProcess))
+        Return EmailListUtilityTests.Messages(Sub() ViewerJobTests.Press(tools, tools.tbProcess))
     End Function
 
     <Fact>
@@ -85,21 +55,21 @@ Public Class ToolsJobTests
         Dim barShown As Boolean
         InTools(Sub(tools)
                     For Each file As String In {a, b}
-                        Choose(tools.OpenFileDialog1, file, Sub() Click(tools, tools.tbAddFile))
+                        DialogJobTests.Choose(tools.OpenFileDialog1, file, Sub() ViewerJobTests.Press(tools, tools.tbAddFile))
                     Next
                     counts = tools.lvEmailAddressFiles.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(1).Text).ToArray()
                     tools.lvEmailAddressFiles.Items(0).Selected = True
                     tip = tools.ToolTip1.GetToolTip(tools.lvEmailAddressFiles)
-                    Choose(tools.SaveFileDialog1, target, Sub() tools.cmdBrowse.PerformClick())
+                    DialogJobTests.Choose(tools.SaveFileDialog1, target, Sub() tools.cmdBrowse.PerformClick())
                     tools.chkRemoveDups.Checked = True
                     tools.chkSortAsc.Checked = True
                     shown = Process(tools)
                     caption = tools.sbEmails.Caption
                     bar = tools.sbProgressBar.EditValue
                     barShown = tools.sbProgressBar.Visibility = DevExpress.XtraBars.BarItemVisibility.Always
-                    Click(tools, tools.tbRemoveFile)
+                    ViewerJobTests.Press(tools, tools.tbRemoveFile)
                     after = String.Join("|", tools.lvEmailAddressFiles.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
-                    Click(tools, tools.tbReset)
+                    ViewerJobTests.Press(tools, tools.tbReset)
                     after &= "|" & tools.lvEmailAddressFiles.Items.Count & "|" & tools.txtTargetFile.Text & "|" & tools.sbEmails.Caption
                 End Sub)
 
@@ -120,8 +90,8 @@ Public Class ToolsJobTests
         Dim count As Integer
         InTools(Sub(tools)
                     shown.AddRange(Process(tools))
-                    Choose(tools.OpenFileDialog1, a, Sub() Click(tools, tools.tbAddFile))
-                    shown.AddRange(EmailListUtilityTests.Messages(Sub() Choose(tools.OpenFileDialog1, a, Sub() Click(tools, tools.tbAddFile))))
+                    DialogJobTests.Choose(tools.OpenFileDialog1, a, Sub() ViewerJobTests.Press(tools, tools.tbAddFile))
+                    shown.AddRange(EmailListUtilityTests.Messages(Sub() DialogJobTests.Choose(tools.OpenFileDialog1, a, Sub() ViewerJobTests.Press(tools, tools.tbAddFile))))
                     count = tools.lvEmailAddressFiles.Items.Count
                     shown.AddRange(Process(tools))
                 End Sub)
@@ -133,7 +103,7 @@ Public Class ToolsJobTests
     Public Sub SortOnlyCopiesASingleFileAndKeepsDuplicates()
         Dim shown As String() = Nothing, caption As String = Nothing
         InTools(Sub(tools)
-                    Choose(tools.OpenFileDialog1, a, Sub() Click(tools, tools.tbAddFile))
+                    DialogJobTests.Choose(tools.OpenFileDialog1, a, Sub() ViewerJobTests.Press(tools, tools.tbAddFile))
                     tools.txtTargetFile.Text = target
                     tools.chkSortAsc.Checked = True
                     shown = Process(tools)
@@ -148,7 +118,7 @@ Public Class ToolsJobTests
     Public Sub ASortErrorIsShownAndProcessCanRunAgain()
         Dim shown As String() = Nothing, enabled As Boolean
         InTools(Sub(tools)
-                    Choose(tools.OpenFileDialog1, a, Sub() Click(tools, tools.tbAddFile))
+                    DialogJobTests.Choose(tools.OpenFileDialog1, a, Sub() ViewerJobTests.Press(tools, tools.tbAddFile))
                     tools.txtTargetFile.Text = Path.Combine(target, "all.txt")
                     shown = Process(tools)
                     enabled = tools.tbProcess.Enabled

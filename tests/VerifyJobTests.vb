@@ -25,17 +25,10 @@ Public Class VerifyJobTests
         Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function
 
-    ''' <summary>Clicks the item's toolbar button, as the user does.</summary>
-    Private Shared Sub Click(frm As frmMain, item As DevExpress.XtraBars.BarItem)
-        Dim button As ToolStripItem = AllControls(frm).OfType(Of ToolStrip)().Where(Function(s) Not TypeOf s Is MenuStrip) _
-            .SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)()).First(Function(b) b.Text = item.Caption)
-        button.PerformClick()
-    End Sub
-
     ''' <summary>Opens the menu that the toolbar button shows and clicks its item; message boxes
     ''' are answered OK and their texts kept in shown, a print preview or file dialog is closed.</summary>
     Private Sub ClickMenu(frm As frmMain, button As DevExpress.XtraBars.BarItem, item As ToolStripMenuItem)
-        Click(frm, button)
+        ViewerJobTests.Press(frm, button)
         Assert.True(item.Owner.Visible, item.Text)
         Using answer As New Timer With {.Interval = 100}
             AddHandler answer.Tick, Sub()
@@ -74,7 +67,7 @@ Public Class VerifyJobTests
                                         Next
                                     End Sub
             answer.Start()
-            Click(frm, frm.tbImport)
+            ViewerJobTests.Press(frm, frm.tbImport)
         End Using
         File.Delete(list)
     End Sub
@@ -97,8 +90,9 @@ Public Class VerifyJobTests
     Friend Shared Sub Verify(frm As frmMain, ParamArray addresses As String())
         frm.Show()
         Import(frm, addresses, Sub(dlg) Return)
-        Click(frm, frm.tbStart)
-        Wait(Function() Not frm.tbStop.Enabled And Rows(frm.lvVerifyResults).Length = addresses.Length)
+        ViewerJobTests.Press(frm, frm.tbStart)
+        Wait(Function() Not frm.tbStop.Enabled And Rows(frm.lvVerifyResults).Length = addresses.Length And
+                 Rows(frm.lvEvents).Any(Function(r) r(1) = "Verify Process Finished..."))
         Assert.False(frm.tbStop.Enabled, "the verification did not finish")
     End Sub
 
@@ -135,7 +129,7 @@ Public Class VerifyJobTests
         Using frm As New frmMain
             frm.Show()
             Import(frm, {"alice@verify.lan", "nobody@verify.lan", "carol@nowhere.lan"}, Sub(dlg) Return)
-            Click(frm, frm.tbStart)
+            ViewerJobTests.Press(frm, frm.tbStart)
             Assert.Equal({False, True, False, False}, {frm.tbStart.Enabled, frm.tbStop.Enabled, frm.tbReset.Enabled, frm.tbSettings.Enabled})
             Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Always, frm.ProgressBarStatusBar.Visibility)
             Wait(Function() Not frm.tbStop.Enabled And Rows(frm.lvVerifyResults).Length = 3)
@@ -181,9 +175,9 @@ Public Class VerifyJobTests
         Using frm As New frmMain
             frm.Show()
             Import(frm, Enumerable.Range(1, 300).Select(Function(i) "user" & i & "@verify.lan").ToArray(), Sub(dlg) Return)
-            Click(frm, frm.tbStart)
+            ViewerJobTests.Press(frm, frm.tbStart)
             Wait(Function() frm.lvVerifyResults.Nodes.Count > 0)
-            Click(frm, frm.tbStop)
+            ViewerJobTests.Press(frm, frm.tbStop)
             Dim count As Integer = frm.lvVerifyResults.Nodes.Count
             ' The verifications under way end; no more start and no more rows show.
             Dim until As Date = Now.AddSeconds(2)
@@ -198,7 +192,7 @@ Public Class VerifyJobTests
             Assert.DoesNotContain("Verify Process Finished...", events)
             Assert.Equal("Emails: 300", frm.sbPanel1.Caption)
 
-            Click(frm, frm.tbReset)
+            ViewerJobTests.Press(frm, frm.tbReset)
             Assert.Equal(0, frm.lvVerifyResults.Nodes.Count + frm.lvEvents.Nodes.Count + frm.VerifyList.Count)
             Assert.Equal({"Emails: 0", "Checked Emails: 0", "Valid Emails: 0", "Unverified Emails: 0"},
                          {frm.sbPanel1.Caption, frm.sbCheckedEmails.Caption, frm.sbValidEmails.Caption, frm.sbInvalidEmails.Caption})

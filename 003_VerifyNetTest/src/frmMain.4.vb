@@ -150,6 +150,7 @@ Partial Public Class frmMain
 
     Private Sub tbStop_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tbStop.ItemClick
         StopVerify()
+        SaveCurrentVerifyLog()
         EnableSorting()
         PlayFinishedWav()
     End Sub

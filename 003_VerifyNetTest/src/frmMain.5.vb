@@ -521,6 +521,7 @@ saveinvalids:
                         BarButtonItem4.Enabled = True
                         Me.ProgressBarStatusBar.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
 
+                        SaveCurrentVerifyLog()
                         AddToEventLog("Verify Process Finished...")
 
                         'end the timer object

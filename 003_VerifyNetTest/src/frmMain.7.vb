@@ -96,8 +96,6 @@ Partial Public Class frmMain
                     CheckIndex += 1
                     Continue Do
                 End If
-                ' Counted before CheckIndex moves on, so VerifyAddress never sees the list done
-                ' while this address is still to run.
                 Threading.Interlocked.Increment(RunningThreads)
                 CheckIndex += 1
                 Dim t As New Threading.Thread(AddressOf VerifyAddress)
@@ -110,14 +108,7 @@ Partial Public Class frmMain
 
     Private Sub VerifyAddress(ByVal index As Object)
         ProcessNextMxServer(CInt(index))
-        ' The last verification of the list to return ends the session.
-        If Threading.Interlocked.Decrement(RunningThreads) = 0 And CheckIndex >= VerifyList.Count And Not m_bcancel Then
-            SaveCurrentVerifyLog()
-        End If
-    End Sub
-
-    Private Sub tbStop_SaveLog(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tbStop.ItemClick
-        SaveCurrentVerifyLog()
+        Threading.Interlocked.Decrement(RunningThreads)
     End Sub
 
     Private Sub CrossThreadSetProgressBarValue(ByVal val As Integer)
