@@ -59,6 +59,7 @@ Public Class DialogJobTests
     Friend Shared Sub Choose(dialog As FileDialog, file As String, act As Action)
         Answer(Function(f) f.GetType().Name = "DialogForm",
                Sub(box)
+                   VerifyJobTests.Listed(box)
                    CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog), ComboBox).Text = file
                    box.AcceptButton.PerformClick()
                End Sub, act)

@@ -51,6 +51,7 @@ Public Class ImportJobTests
                                            ' An exception here would end in Mono's exception dialog; it is thrown once the button's work is done.
                                            Try
                                                If dlg.GetType().Name = "DialogForm" Then
+                                                   VerifyJobTests.Listed(dlg)
                                                    dlg.AcceptButton.PerformClick()
                                                ElseIf dlg.GetType().Name = "MessageBoxForm" Then
                                                    shown.Add(CStr(dlg.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dlg)))

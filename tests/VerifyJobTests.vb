@@ -25,6 +25,16 @@ Public Class VerifyJobTests
         Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function
 
+    ''' <summary>Waits until Mono's file dialog has listed its folder: a listing that ends after
+    ''' the dialog has closed throws on its own thread, which ends the whole test run.</summary>
+    Friend Shared Sub Listed(dlg As Form)
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim owner As FileDialog = TryCast(dlg.GetType().GetField("owner", flags)?.GetValue(dlg), FileDialog)
+        If owner Is Nothing Then Return
+        Dim vfs As Object = GetType(FileDialog).GetField("vfs", flags).GetValue(owner)
+        CType(vfs.GetType().GetField("worker", flags).GetValue(vfs), Threading.Thread)?.Join(10000)
+    End Sub
+
     ''' <summary>Opens the menu that the toolbar button shows and clicks its item; message boxes
     ''' are answered OK and their texts kept in shown, a print preview or file dialog is closed.</summary>
     Private Sub ClickMenu(frm As frmMain, button As DevExpress.XtraBars.BarItem, item As ToolStripMenuItem)
@@ -37,6 +47,7 @@ Public Class VerifyJobTests
                                                 shown.Add(CStr(dlg.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dlg)))
                                                 dlg.Close()
                                             ElseIf TypeOf dlg Is PrintPreviewDialog Or dlg.GetType().Name = "DialogForm" Then
+                                                Listed(dlg)
                                                 shown.Add(If(TypeOf dlg Is PrintPreviewDialog, "preview", "file dialog"))
                                                 dlg.Close()
                                             End If
@@ -62,6 +73,7 @@ Public Class VerifyJobTests
                                                 setUp(CType(dlg, frmImport))
                                                 CType(dlg, frmImport).cmdImport.PerformClick()
                                             ElseIf dlg.GetType().Name = "DialogForm" Then
+                                                Listed(dlg)
                                                 dlg.AcceptButton.PerformClick()
                                             End If
                                         Next
@@ -72,7 +84,7 @@ Public Class VerifyJobTests
         File.Delete(list)
     End Sub
 
-    Private Shared Sub Wait(until As Func(Of Boolean))
+    Friend Shared Sub Wait(until As Func(Of Boolean))
         Dim limit As Date = Now.AddSeconds(60)
         Do Until until() Or Now > limit
             Application.DoEvents()

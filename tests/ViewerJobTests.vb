@@ -51,6 +51,7 @@ Public Class ViewerJobTests
                                       Dim dlg As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible And Not before.Contains(f) And (f.GetType().Name = "DialogForm" Or TypeOf f Is PrintPreviewDialog))
                                       If dlg Is Nothing Then Return
                                       wait.Stop()
+                                      VerifyJobTests.Listed(dlg)
                                       If answer IsNot Nothing Then answer(dlg)
                                       If dlg.AcceptButton Is Nothing Then dlg.Close() Else dlg.AcceptButton.PerformClick()
                                   End Sub
@@ -191,7 +192,8 @@ Public Class ViewerJobTests
                          Accept(Sub() Press(v, v.mnuCustomize), Sub(dlg) VerifyJobTests.AllControls(dlg).OfType(Of RadioButton)().First(Function(r) r.Name = "radio_landscape").Checked = True)
                          Dim pages As New List(Of Boolean)
                          AddHandler v.PrintDocument1.PrintPage, Sub(s, e) pages.Add(e.PageSettings.Landscape)
-                         Accept(Sub() Press(v, v.mnuPrintPreview))
+                         ' The preview draws its pages once it shows.
+                         Accept(Sub() Press(v, v.mnuPrintPreview), Sub(dlg) VerifyJobTests.Wait(Function() pages.Count > 0))
                          Assert.Equal({True}, pages)
                          Assert.Contains("bob@verify.lan", DialogJobTests.Printed(token, Sub() Accept(Sub() Press(v, v.mnuPrint))))
                      End Sub)

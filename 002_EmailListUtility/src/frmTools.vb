@@ -25,6 +25,7 @@ Public Class frmTools
         Opacity = Opacity - 0.1
         If Opacity = 0 Then
             blnClose = True
+            Timer.Enabled = False
             Close()
         End If
         

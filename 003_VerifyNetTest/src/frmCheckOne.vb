@@ -17,6 +17,7 @@ Public Class frmCheckOne
             ' Set before Close so that FormClosing lets this close through instead of starting the
             ' fade again.
             blnClose = True
+            Timer.Enabled = False
             Me.Close()
         End If
     End Sub

@@ -18,6 +18,7 @@ Public Class frmExcludeLists
         Me.Opacity = Me.Opacity - 0.1
         If Me.Opacity = 0 Then
             blnClose = True
+            Timer.Enabled = False
             Me.Close()
         End If
     End Sub

@@ -17,6 +17,7 @@ Public Class frmImport
             ' This must be set before Me.Close(), or FormClosing would cancel the close again and
             ' restart the timer.
             blnClose = True
+            Timer.Enabled = False
             Me.Close()
         End If
     End Sub

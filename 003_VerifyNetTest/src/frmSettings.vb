@@ -32,6 +32,7 @@ Public Class frmSettings
             ' This must be set before Close, or the Closing handler would cancel the close again
             ' and restart the timer.
             blnClose = True
+            Timer.Enabled = False
             Me.Close()
         End If
     End Sub

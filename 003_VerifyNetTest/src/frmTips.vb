@@ -16,6 +16,7 @@ Public Class frmTips
             ' Set this before calling Close, so FormClosing lets the close through instead of
             ' restarting the fade.
             blnClose = True
+            Timer.Enabled = False
             Me.Close()
         End If
     End Sub

@@ -14,6 +14,7 @@ Public Class frmWhois
         ' Reaching zero opacity marks the fade as done, so FormClosing stops cancelling.
         If Me.Opacity = 0 Then
             blnClose = True
+            Timer.Enabled = False
             Me.Close()
         End If
 
