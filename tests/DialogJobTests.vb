@@ -135,6 +135,20 @@ Public Class DialogJobTests
     End Sub
 
     <Fact>
+    Public Sub ADialogStaysClosedOnceItHasFadedOut()
+        Using main As New frmMain
+            main.Show()
+            Dim whois As frmWhois = Nothing
+            ViewerJobTests.InForm(Of frmWhois)(Sub() ViewerJobTests.Press(main, main.BarButtonItem32), Sub(dlg) whois = dlg)
+            ' A fade timer left running would close the closed window again and again.
+            Dim until As Date = Now.AddSeconds(1)
+            VerifyJobTests.Wait(Function() Now > until)
+            Assert.False(whois.IsDisposed)
+            whois.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub WhoisLooksUpADomainAndSavesAndPrintsTheAnswer()
         Dim token As String = CStr(Now.Ticks)
         Dim saved As String = Path.Combine(dir, "whois.txt")

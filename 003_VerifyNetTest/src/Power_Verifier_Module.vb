@@ -207,6 +207,7 @@ Public Class Udp_Lib
             ' The receive starts only after the send, on its own thread, and blocks until a
             ' datagram arrives.
             Dim oThread As Object = New System.Threading.Thread(AddressOf GetData)
+            oThread.IsBackground = True
             oThread.Start()
         Catch ex As Exception
             RaiseEvent onError(ex.ToString)

@@ -85,12 +85,21 @@ Public Class frmCheckOne
     ''' </summary>
     Private Sub oVerify_AddressValidated(ByRef bValid As Boolean, ByRef ErrorCode As Verify_Net_Test.EmailVerify.ERROR_CODE, ByVal Index As Integer) Handles oVerify.AddressValidated
         On Error Resume Next
+        ' Raised on the socket's thread: the window changes on its own thread.
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New EmailVerify.AddressValidatedEventHandler(AddressOf oVerify_AddressValidated), bValid, ErrorCode, Index)
+            Exit Sub
+        End If
         cmdVerify.Enabled = True
         txtLog.Text &= vbNewLine & vbNewLine & "Valid Address: " & bValid.ToString
     End Sub
 
     Private Sub oVerify_ServerLog(ByRef bFinished As Boolean, ByRef sLog As String) Handles oVerify.ServerLog
         On Error Resume Next
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New EmailVerify.ServerLogEventHandler(AddressOf oVerify_ServerLog), bFinished, sLog)
+            Exit Sub
+        End If
         If txtLog.Text = "" Then
             txtLog.Text = sLog
         Else
