@@ -135,6 +135,37 @@ Public Class DialogJobTests
     End Sub
 
     <Fact>
+    Public Sub CheckOneOnAFirstStartAsksTheMachinesDnsServer()
+        ' Nothing saved: auto-detect, with no server stored.
+        DeleteSetting(App, Section, "AutoDetect")
+        DeleteSetting(App, Section, "AltDnsServer")
+        Dim log As String = Nothing
+        InDialog(Of frmCheckOne)(Function(m) m.tbCheck1, Sub(dlg) log = Check(dlg, "alice@verify.lan"))
+
+        ' run-tests names the mail host as this machine's DNS server.
+        Assert.StartsWith("Trying DNS: " & GetDnsAddress() & vbNewLine, log)
+        Assert.EndsWith(vbNewLine & "Valid Address: True", log)
+    End Sub
+
+    <Fact>
+    Public Sub CheckOneEndsWhenTheDnsServerGivesNothingAfterTheSetTimeOut()
+        SaveSetting(App, Section, "AltDnsServer", "127.0.0.254")
+        SaveSetting(App, Section, "TimeOut", "3")
+        Dim log As String = Nothing, verify As Boolean
+        Dim took As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+        Using silent As New Net.Sockets.UdpClient(New Net.IPEndPoint(Net.IPAddress.Parse("127.0.0.254"), 53))
+            InDialog(Of frmCheckOne)(Function(m) m.tbCheck1, Sub(dlg)
+                log = Check(dlg, "alice@verify.lan")
+                verify = dlg.cmdVerify.Enabled
+            End Sub)
+        End Using
+
+        Assert.True(verify)
+        Assert.Equal("Trying DNS: 127.0.0.254" & vbNewLine & "No DNS records found" & vbNewLine & vbNewLine & "Valid Address: False", log)
+        Assert.InRange(took.Elapsed.TotalSeconds, 3, 10)
+    End Sub
+
+    <Fact>
     Public Sub ADialogStaysClosedOnceItHasFadedOut()
         Using main As New frmMain
             main.Show()

@@ -168,11 +168,11 @@ Public Class ViewerJobTests
                          Accept(Sub() Press(v, v.tbOpen), Sub(dlg) FileName(dlg).Text = csv)
                          Assert.Matches("bob@verify\.lan +\| VALID +\| 250 Sender OK +\| localhost ", v.txtTextMessage.Text)
 
-                         ' Save As writes the text into the folder chosen, Save to the name chosen.
+                         ' Save As and Save write the text to the name chosen.
                          ' Mono's file dialog can hang on an OK while it still draws the pictures of a folder.
                          v.dlgSave.InitialDirectory = dir
                          Accept(Sub() Press(v, v.mnuSaveAs), Sub(dlg) FileName(dlg).Text = saved)
-                         Assert.Contains("bob@verify.lan", File.ReadAllText(Directory.GetFiles(dir, "results*").Single()))
+                         Assert.Contains("bob@verify.lan", File.ReadAllText(saved))
                          v.txtTextMessage.Select(0, 0)
                          v.txtTextMessage.SelectedText = "checked "
                          Press(v, v.mnuSave)

@@ -101,7 +101,7 @@ Public Class CSVLogViewer
 
         If (dlgSave.ShowDialog() = DialogResult.OK) Then
             Fname = dlgSave.FileName
-            txtTextMessage.SaveFile(Fname & ".txtTextMessage")
+            txtTextMessage.SaveFile(Fname)
 
             ' Keeps only the part after the last backslash; with none, ipos is -1 and the whole
             ' name is kept. Example: "dir\doc1.txt" gives ipos 3, length 12 - 4 = 8, "doc1.txt".

@@ -68,6 +68,7 @@ Public Class EmailVerify
     Private msMxRecords As New ArrayList
     Private miMxRecIndex As Short
     Private miDnsRetrys As Short
+    Private miDnsTimeOut As Short
     Private msAuthCode As String
     Private msMXServer As String
     Private msServerLog As String
@@ -135,7 +136,7 @@ Public Class EmailVerify
     End Property
     Public WriteOnly Property DnsServerTimeOut() As Short
         Set(ByVal Value As Short)
-            oDns.TimeOut = Value
+            miDnsTimeOut = Value
         End Set
     End Property
     Public WriteOnly Property Host() As String
@@ -213,6 +214,7 @@ Public Class EmailVerify
         AddToSessionLog("Trying DNS: " & msDnsAddress)
 
         oDns = New DnsQuery
+        oDns.TimeOut = miDnsTimeOut
         oDns.Query = vaRecipParts(1)
         oDns.NameServer = msDnsAddress
         oDns.Query_Type = DnsQuery.QueryType.MX
@@ -718,7 +720,8 @@ Err_Proc:
 
         ' Each answer's ToString is used directly as the host name for Connect. The first record
         ' is tried first, and the timer handler moves on through the rest.
-        If rec.Answers IsNot Nothing Then
+        ' A failed query leaves no response.
+        If rec IsNot Nothing AndAlso rec.Answers IsNot Nothing Then
 
             For x = 0 To rec.Answers.Length - 1
                 msMxRecords.Add(rec.Answers(x).ToString)

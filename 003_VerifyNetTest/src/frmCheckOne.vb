@@ -32,7 +32,7 @@ Public Class frmCheckOne
         Dim DNS_Address As String
         ' Option Compare Text makes this also match "Yes" or "YES".
         If GetSetting("PowerEmailVerifier", "Settings", "AutoDetect", "yes") = "yes" Then
-            DNS_Address = GetSetting("PowerEmailVerifier", "Settings", "AutoDnsServer", "")
+            DNS_Address = GetSetting("PowerEmailVerifier", "Settings", "AutoDnsServer", GetDnsAddress())
         Else
             DNS_Address = GetSetting("PowerEmailVerifier", "Settings", "AltDnsServer", "")
         End If

@@ -203,7 +203,6 @@ Partial Public Class frmMain
         m_ntotal = 0
         m_nsent = 0
         m_nfailure = 0
-        m_bcancel = False
         CheckIndex = 0
         Me.txtDebug.Text = ""
         Me.txtWhoisInfo.Text = ""
@@ -358,7 +357,9 @@ Partial Public Class frmMain
         ' The loop count is taken before the loop starts. Entries enqueued while it runs wait for
         ' the next tick, and Dequeue never runs on an empty queue.
         For i = 1 To TotalEmails
-            index = EmailQueue.Dequeue()
+            SyncLock EmailQueue
+                index = EmailQueue.Dequeue()
+            End SyncLock
             ' The order of detail must match the grid columns: Email, Status, Comments, MxServer,
             ' Time Finished.
             detail(0) = VerifyList(index).EmailAddress

@@ -411,7 +411,7 @@ saveinvalids:
                 Try
                     oClient.SendMail(pl, oMail)
                     'sleep not needed with Verify command
-                    m_nsuccess += 1
+                    Interlocked.Increment(m_nsuccess)
                     ' Reaching this line only means SendMail returned without an exception from
                     ' this server.
                     VerifyList(index).Comments = "250 Sender OK"
@@ -429,7 +429,7 @@ saveinvalids:
                     ' Comments field.
                     sTemp = Replace(sTemp, vbCrLf, " ")
 
-                    m_nfailure += 1
+                    Interlocked.Increment(m_nfailure)
                     VerifyList(index).Comments = sTemp
                     VerifyList(index).ValidAddress = False
                     If gbRegStatus = True Then AutoSaveInvalidList.Add(index)
@@ -440,7 +440,7 @@ saveinvalids:
 
                     sTemp = Replace(sTemp, vbCrLf, " ")
 
-                    m_nfailure += 1
+                    Interlocked.Increment(m_nfailure)
                     VerifyList(index).Comments = sTemp
                     VerifyList(index).ValidAddress = False
                     If gbRegStatus = True Then AutoSaveInvalidList.Add(index)
@@ -453,7 +453,7 @@ saveinvalids:
 
                     sTemp = Replace(sTemp, vbCrLf, " ")
 
-                    m_nfailure += 1
+                    Interlocked.Increment(m_nfailure)
                     VerifyList(index).Comments = sTemp
                     VerifyList(index).ValidAddress = False
                     If gbRegStatus = True Then AutoSaveInvalidList.Add(index)
@@ -464,7 +464,7 @@ saveinvalids:
 
                     sTemp = Replace(sTemp, vbCrLf, " ")
 
-                    m_nfailure += 1
+                    Interlocked.Increment(m_nfailure)
                     VerifyList(index).Comments = sTemp
                     VerifyList(index).ValidAddress = False
                     If gbRegStatus = True Then AutoSaveInvalidList.Add(index)
@@ -475,7 +475,7 @@ saveinvalids:
                     If i < dpt.Length - 1 Then Continue For
                     Dim sTemp As String = String.Format("{0}", oException.Message)
                     sTemp = Replace(sTemp, vbCrLf, " ")
-                    m_nfailure += 1
+                    Interlocked.Increment(m_nfailure)
                     VerifyList(index).Comments = sTemp
                     VerifyList(index).ValidAddress = False
                     If gbRegStatus = True Then AutoSaveInvalidList.Add(index)
@@ -483,7 +483,6 @@ saveinvalids:
                 End Try
                 'here maybe should sleep to be more netiquette.
 
-                m_nsent += 1
                 ' Set before the index is queued, because the save routines only write entries
                 ' with Finished = True.
                 VerifyList(index).Finished = True
@@ -494,9 +493,13 @@ saveinvalids:
                     VerifyList(index).SessionLog = oClient.SmtpConversation
                     ' The index is queued whether or not copying the log fields throws, so every
                     ' finished address still reaches EmailQueue.
-                    EmailQueue.Enqueue(index)
+                    SyncLock EmailQueue
+                        EmailQueue.Enqueue(index)
+                    End SyncLock
                 Catch ex1 As Exception
-                    EmailQueue.Enqueue(index)
+                    SyncLock EmailQueue
+                        EmailQueue.Enqueue(index)
+                    End SyncLock
                 End Try
 
                 Try
@@ -508,9 +511,11 @@ saveinvalids:
                         tcl = VerifyList.Count
                     End If
 
-                    ' This runs once per finished address; the wrap-up happens when the sent count
-                    ' reaches the number of real addresses.
-                    If m_nsent >= tcl Then
+                    ' This runs once per finished address, after its row is queued; the wrap-up
+                    ' happens once, on the window's thread, when the sent count reaches the number
+                    ' of real addresses of a run that was not stopped.
+                    If Interlocked.Increment(m_nsent) = tcl And Not m_bcancel Then
+                        Me.Invoke(New MethodInvoker(Sub()
                         Timer2.Enabled = False
                         UpdateStats()
 
@@ -531,6 +536,7 @@ saveinvalids:
 
                         EnableSorting()
                         PlayFinishedWav()
+                        End Sub))
                     End If
                 Catch
                 End Try
@@ -538,7 +544,8 @@ saveinvalids:
                 Exit For
             Next
         Catch ex As Exception
-            MsgBox(ex.ToString)
+            ' A stopped run's threads may still return after Reset has emptied the list.
+            If Not m_bcancel Then MsgBox(ex.ToString)
         End Try
 
     End Sub
