@@ -2,25 +2,32 @@
 Public Class EmailListUtilityTests
     Implements IDisposable
 
-    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+    ' The files sit in the temp folder itself: Mono's file dialog opens next time in the last folder
+    ' it chose from, and a folder since deleted would stop it with a message box.
+    Private ReadOnly files As New List(Of String)
     Private ReadOnly form As New Email_List_Utility.frmTools()
 
     Public Sub New()
-        Directory.CreateDirectory(dir)
         form.Show()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         form.Dispose()
-        Directory.Delete(dir, True)
+        files.ForEach(AddressOf IO.File.Delete)
     End Sub
 
-    ''' <summary>Writes an address file and lists it, as Add does with the file chosen.</summary>
-    Private Sub AddFile(ByVal name As String, ByVal ParamArray addresses As String())
-        Dim file As String = Path.Combine(dir, name)
-        IO.File.WriteAllLines(file, addresses)
-        form.lvEmailAddressFiles.Items.Add(New ListViewItem(file, 0))
-    End Sub
+    ''' <summary>A new file's name in the temp folder; the file holds the addresses, if any are given.</summary>
+    Private Function NewFile(ByVal ParamArray addresses As String()) As String
+        Dim file As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        files.Add(file)
+        If addresses.Length > 0 Then IO.File.WriteAllLines(file, addresses)
+        Return file
+    End Function
+
+    ''' <summary>Adds the file with Add, chosen in the file dialog; returns the messages shown.</summary>
+    Private Function AddFile(ByVal file As String) As String()
+        Return Messages(Sub() DialogJobTests.Choose(form.OpenFileDialog1, file, AddressOf form.cmdAdd.PerformClick))
+    End Function
 
     ''' <summary>Runs act and returns the texts of the message boxes it showed, closing each as it
     ''' shows (Mono's message box form keeps its text in msgbox_text).</summary>
@@ -43,24 +50,30 @@ Public Class EmailListUtilityTests
 
     <Fact>
     Public Sub StartSortsTheMergedFilesAndDropsDuplicates()
-        AddFile("a.txt", "carol@c.lan", "alice@a.lan", "carol@c.lan")
-        AddFile("b.txt", "bob@b.lan", "alice@a.lan")
-        form.txtTargetFile.Text = Path.Combine(dir, "all.txt")
+        AddFile(NewFile("carol@c.lan", "alice@a.lan", "carol@c.lan"))
+        AddFile(NewFile("bob@b.lan", "alice@a.lan"))
+        Dim target As String = NewFile()
+        DialogJobTests.Choose(form.SaveFileDialog1, target, AddressOf form.cmdBrowse.PerformClick)
         form.chkRemoveDups.Checked = True
         form.chkSortAsc.Checked = True
         Dim bar As New List(Of Integer)
         AddHandler form.SortSol1.SortPercentage, Sub(s, e) bar.Add(form.ProgressBar1.Value)
 
         Assert.Equal({"Finished Processing Emails!"}, Messages(AddressOf form.cmdStart.PerformClick))
-        Assert.Equal({"alice@a.lan", "bob@b.lan", "carol@c.lan"}, IO.File.ReadAllLines(form.txtTargetFile.Text))
+        ' Each file listed shows how many addresses it holds.
+        Assert.Equal({"3", "2"}, form.lvEmailAddressFiles.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(1).Text))
+        Assert.Equal({"alice@a.lan", "bob@b.lan", "carol@c.lan"}, IO.File.ReadAllLines(target))
         Assert.Equal("3", form.txtEmails.Text)
         Assert.True(bar.Count > 1 AndAlso bar(0) < 100 AndAlso bar(bar.Count - 1) = 100)
     End Sub
 
     <Fact>
-    Public Sub StartWithoutFileOrTargetSaysWhatIsMissing()
+    Public Sub StartSaysWhatIsMissingAndAddWhatIsRepeated()
         Assert.Equal({"Please add address file"}, Messages(AddressOf form.cmdStart.PerformClick))
-        AddFile("a.txt", "alice@a.lan")
+        Dim file As String = NewFile("alice@a.lan")
+        Assert.Empty(AddFile(file))
+        Assert.Equal({"File has already been loaded"}, AddFile(file))
+        Assert.Equal(1, form.lvEmailAddressFiles.Items.Count)
         Assert.Equal({"Please specify file to save processed emails to"}, Messages(AddressOf form.cmdStart.PerformClick))
     End Sub
 

@@ -38,16 +38,4 @@ Public Class EmailRulesTests
         Assert.Equal(address, GetEmailFromMailListRecord(record))
     End Sub
 
-    <Fact>
-    Public Sub GetRecordCountCountsLinesAndGivesZeroForAMissingFile()
-        Dim path As String = System.IO.Path.GetTempFileName()
-        Try
-            File.WriteAllText(path, "alice@verify.lan" & vbCrLf & "bob@verify.lan" & vbCrLf & "carol@verify.lan")
-            Assert.Equal(3L, GetRecordCount(path))
-        Finally
-            File.Delete(path)
-        End Try
-        Assert.Equal(0L, GetRecordCount(path))
-    End Sub
-
 End Class

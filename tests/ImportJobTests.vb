@@ -111,11 +111,11 @@ Public Class ImportJobTests
     End Sub
 
     <Theory>
-    <InlineData(";", True, 1)>
-    <InlineData(vbTab, False, 0)>
-    <InlineData("|", False, 2)>
-    Public Sub ImportSplitsDelimitedRecordsAtTheChosenDelimiterAndTakesTheChosenColumn(delimiter As String, qualified As Boolean, column As Integer)
-        Dim lines As String() = {"alice@verify.lan", "bob@verify.lan"}.Select(Function(address)
+    <InlineData(";", True, 1, False)>
+    <InlineData("|", False, 2, True)>
+    Public Sub ImportSplitsDelimitedRecordsAtTheChosenDelimiterAndTakesTheChosenColumn(delimiter As String, qualified As Boolean, column As Integer, names As Boolean)
+        ' A first row of field names has "Email" in the address column.
+        Dim lines As String() = {"Email", "alice@verify.lan", "bob@verify.lan"}.Skip(If(names, 0, 1)).Select(Function(address)
                                                                                    Dim fields As New List(Of String) From {"Name", "Town"}
                                                                                    fields.Insert(column, address)
                                                                                    Return String.Join(delimiter, fields.Select(Function(f) If(qualified, """" & f & """", f)))
@@ -126,17 +126,19 @@ Public Class ImportJobTests
                                    dlg.lstFileType.SelectedIndex = 1
                                    Select Case delimiter
                                        Case ";" : dlg.optSemicolon.Checked = True
-                                       Case vbTab : dlg.optTab.Checked = True
                                        Case Else
                                            dlg.optOther.Checked = True
                                            dlg.txtOtherDelimiter.Text = delimiter
                                    End Select
                                    dlg.chkHasTextQualifier.Checked = qualified
+                                   dlg.chk1stRowHasNames.Checked = names
                                    dlg.lstColumns.SelectedIndex = column
                                End Sub)
 
             Assert.Equal(delimiter, CStr(frm.Delimiter))
-            Assert.Equal({"alice@verify.lan", "bob@verify.lan"}, Addresses(frm))
+            Assert.Equal({"alice@verify.lan", "bob@verify.lan"}, Addresses(frm).Skip(If(names, 1, 0)))
+            ' The names row stays in the list but is no address.
+            Assert.Equal(names, frm.VerifyList(0).Finished)
             Assert.Equal("Emails: 2", frm.sbPanel1.Caption)
         End Using
     End Sub

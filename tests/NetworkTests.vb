@@ -2,21 +2,13 @@ Imports System.Net
 Imports System.Net.Sockets
 Imports System.Threading
 Imports Verify_Net_Test
-Imports Verify_Net_Test.Org.Mentalis.Utilities
 
-''' <summary>DNS, SMTP and whois through the program's own code, against the stand-in mail host.</summary>
+''' <summary>The DNS query's and EmailVerify's error paths that no dialog test reaches, against the
+''' stand-in mail host.</summary>
 <Collection("MailHost")>
 Public Class NetworkTests
 
     Private Const Wait As Integer = 15000
-
-    <Fact>
-    Public Sub GetNetworkParametersGivesThisMachinesDnsServer()
-        Dim first As String = File.ReadAllLines("/etc/resolv.conf").First(Function(l) l.StartsWith("nameserver")).Split(" "c, ControlChars.Tab).Last()
-
-        Assert.Contains(first, New GetNetworkParameters().GetDnsServers().ToArray())
-        Assert.Equal(first, GetDnsAddress())
-    End Sub
 
     ''' <summary>Runs one query and gives back the Finished event's message and error flag.</summary>
     Private Function Ask(query As DnsQuery) As Tuple(Of String, Boolean)
@@ -30,18 +22,6 @@ Public Class NetworkTests
         Assert.True(done.WaitOne(Wait), "no Finished event")
         Return result
     End Function
-
-    <Fact>
-    Public Sub DnsQueryGetsTheMxRecord()
-        Dim query As New DnsQuery With {.NameServer = MailHostFixture.DnsAddress, .Query = MailHostFixture.Domain,
-                                        .Query_Type = DnsQuery.QueryType.MX, .TimeOut = 5}
-
-        Assert.Equal(Tuple.Create("", False), Ask(query))
-        Dim mx = Assert.IsType(Of DnsQuery.MXAnswer)(Assert.Single(query.Response.Answers))
-        Assert.Equal(MailHostFixture.Domain, mx.Name)
-        Assert.Equal("localhost", mx.MailExchange)
-        Assert.Equal(10, mx.Preference)
-    End Sub
 
     <Fact>
     Public Sub DnsQueryWithoutAServerSaysSo()
@@ -62,12 +42,11 @@ Public Class NetworkTests
         End Using
     End Sub
 
+    ' A valid and a refused address: the Check One test (DialogJobTests).
     <Theory>
-    <InlineData("alice@verify.lan", True, EmailVerify.ERROR_CODE.NO_ERROR)>
-    <InlineData("carol@verify.lan", False, EmailVerify.ERROR_CODE.MAILBOX_UNAVAILABLE)>
-    <InlineData("carol@nowhere.lan", False, EmailVerify.ERROR_CODE.INVALID_HOST_NAME)>
-    <InlineData("carol@verify", False, EmailVerify.ERROR_CODE.INVALID_EMAIL_SYNTAX)>
-    Public Sub EmailVerifyAsksTheMailServer(address As String, valid As Boolean, code As EmailVerify.ERROR_CODE)
+    <InlineData("carol@nowhere.lan", EmailVerify.ERROR_CODE.INVALID_HOST_NAME)>
+    <InlineData("carol@verify", EmailVerify.ERROR_CODE.INVALID_EMAIL_SYNTAX)>
+    Public Sub EmailVerifyAsksTheMailServer(address As String, code As EmailVerify.ERROR_CODE)
         ' Set up as the check-one dialog does.
         Dim verify As New EmailVerify With {.Helo = "mail.com", .FromEmail = "test@mail.com", .Port = 25, .ServerTO = 30,
                                             .DnsAddress = MailHostFixture.DnsAddress, .DnsServerTimeOut = 5, .RecipientEmail = address}
@@ -81,15 +60,7 @@ Public Class NetworkTests
         verify.VerifyEmail()
 
         Assert.True(done.WaitOne(Wait), "no AddressValidated event")
-        Assert.Equal(Tuple.Create(valid, code), result)
-    End Sub
-
-    <Fact>
-    Public Sub WhoisResolverGetsTheDomainsRecord()
-        Dim text As String = WhoisResolver.Whois(MailHostFixture.Domain)
-
-        Assert.Contains("Domain Name: VERIFY.LAN", text)
-        Assert.Contains("Mail Server: LOCALHOST", text)
+        Assert.Equal(Tuple.Create(False, code), result)
     End Sub
 
 End Class

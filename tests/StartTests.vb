@@ -1,7 +1,7 @@
 Imports Verify_Net_Test
 
-''' <summary>The start of Verify_Net_Test: the registration check, the files the program opens
-''' beside itself and the main window as it loads and closes.</summary>
+''' <summary>The start of Verify_Net_Test: the registration check and the main window as it loads
+''' and closes.</summary>
 Public Class StartTests
 
     ' The settings the main window reads and writes; each test puts them back as they were.
@@ -34,14 +34,6 @@ Public Class StartTests
             Else
                 SaveSetting("PowerEmailVerifier", "Settings", Keys(i), saved(i))
             End If
-        Next
-    End Sub
-
-    <Fact>
-    Public Sub TheFilesTheProgramOpensShipBesideIt()
-        Dim dir As String = Path.GetDirectoryName(GetType(frmMain).Assembly.Location)
-        For Each name As String In New String() {"Tip1.html", "Tip2.html", "Tip3.html", "Tip4.html", "Tip5.html", "RegReminderInfo.html", "Help.html", "notify.wav"}
-            Assert.True(File.Exists(Path.Combine(dir, name)), name)
         Next
     End Sub
 

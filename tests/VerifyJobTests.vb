@@ -60,8 +60,8 @@ Public Class VerifyJobTests
     End Sub
 
     ''' <summary>Imports the lines through tbImport: the file dialog takes the file that is set,
-    ''' and frmImport imports once setUp has set it.</summary>
-    Private Shared Sub Import(frm As frmMain, lines As String(), setUp As Action(Of frmImport))
+    ''' and frmImport imports one address a line.</summary>
+    Private Shared Sub Import(frm As frmMain, lines As String())
         Dim list As String = Path.GetTempFileName()
         File.WriteAllLines(list, lines)
         frm.OpenFileDialog1.FileName = list
@@ -70,7 +70,6 @@ Public Class VerifyJobTests
                                         For Each dlg As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                             If TypeOf dlg Is frmImport Then
                                                 answer.Stop()
-                                                setUp(CType(dlg, frmImport))
                                                 CType(dlg, frmImport).cmdImport.PerformClick()
                                             ElseIf dlg.GetType().Name = "DialogForm" Then
                                                 Listed(dlg)
@@ -101,7 +100,7 @@ Public Class VerifyJobTests
     ''' <summary>Imports the addresses and verifies them with tbStart, until the run has ended.</summary>
     Friend Shared Sub Verify(frm As frmMain, ParamArray addresses As String())
         frm.Show()
-        Import(frm, addresses, Sub(dlg) Return)
+        Import(frm, addresses)
         ViewerJobTests.Press(frm, frm.tbStart)
         Wait(Function() Not frm.tbStop.Enabled And Rows(frm.lvVerifyResults).Length = addresses.Length And
                  Rows(frm.lvEvents).Any(Function(r) r(1) = "Verify Process Finished..."))
@@ -116,31 +115,10 @@ Public Class VerifyJobTests
     End Sub
 
     <Fact>
-    Public Sub ImportReadsTheAddressColumnChosenInFrmImport()
-        Using frm As New frmMain
-            frm.Show()
-            Import(frm, {"Name,Email", "Alice,alice@verify.lan", "Bob,bob@verify.lan"},
-                   Sub(dlg)
-                       dlg.lstFileType.SelectedIndex = 1
-                       dlg.chk1stRowHasNames.Checked = True
-                       dlg.lstColumns.SelectedIndex = 1
-                   End Sub)
-
-            Assert.Equal(frmMain.RecordType.DELIMITED, frm.ImportFileRecType)
-            Assert.Equal({"Email", "alice@verify.lan", "bob@verify.lan"}, frm.VerifyList.Select(Function(r) r.EmailAddress))
-            Assert.Equal("Alice,alice@verify.lan", frm.VerifyList(1).RawAddressRecord)
-            ' The header row stays in the list but is no address.
-            Assert.True(frm.VerifyList(0).Finished)
-            Assert.Equal("Emails: 2", frm.sbPanel1.Caption)
-            Assert.True(frm.tbStart.Enabled)
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub StartVerifiesEveryAddressAgainstItsMailServer()
         Using frm As New frmMain
             frm.Show()
-            Import(frm, {"alice@verify.lan", "nobody@verify.lan", "carol@nowhere.lan"}, Sub(dlg) Return)
+            Import(frm, {"alice@verify.lan", "nobody@verify.lan", "carol@nowhere.lan"})
             ViewerJobTests.Press(frm, frm.tbStart)
             Assert.Equal({False, True, False, False}, {frm.tbStart.Enabled, frm.tbStop.Enabled, frm.tbReset.Enabled, frm.tbSettings.Enabled})
             Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Always, frm.ProgressBarStatusBar.Visibility)
@@ -186,7 +164,7 @@ Public Class VerifyJobTests
     Public Sub StopEndsTheRunMidwayAndResetClearsTheWindow()
         Using frm As New frmMain
             frm.Show()
-            Import(frm, Enumerable.Range(1, 300).Select(Function(i) "user" & i & "@verify.lan").ToArray(), Sub(dlg) Return)
+            Import(frm, Enumerable.Range(1, 300).Select(Function(i) "user" & i & "@verify.lan").ToArray())
             ViewerJobTests.Press(frm, frm.tbStart)
             Wait(Function() frm.lvVerifyResults.Nodes.Count > 0)
             ViewerJobTests.Press(frm, frm.tbStop)
