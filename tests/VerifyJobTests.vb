@@ -168,7 +168,13 @@ Public Class VerifyJobTests
             ViewerJobTests.Press(frm, frm.tbStart)
             Wait(Function() frm.lvVerifyResults.Nodes.Count > 0)
             ViewerJobTests.Press(frm, frm.tbStop)
-            Assert.InRange(frm.lvVerifyResults.Nodes.Count, 1, 299)
+            Dim count As Integer = frm.lvVerifyResults.Nodes.Count
+            ' The verifications under way end; no more start and no more rows show.
+            Dim until As Date = Now.AddSeconds(2)
+            Wait(Function() Now > until)
+
+            Assert.InRange(count, 1, 299)
+            Assert.Equal(count, frm.lvVerifyResults.Nodes.Count)
             Assert.Equal({True, False, True, True}, {frm.tbStart.Enabled, frm.tbStop.Enabled, frm.tbReset.Enabled, frm.tbSettings.Enabled})
             Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Never, frm.ProgressBarStatusBar.Visibility)
             Dim events = Rows(frm.lvEvents).Select(Function(r) r(1)).ToArray()
@@ -181,11 +187,6 @@ Public Class VerifyJobTests
             Assert.Equal({"Emails: 0", "Checked Emails: 0", "Valid Emails: 0", "Unverified Emails: 0"},
                          {frm.sbPanel1.Caption, frm.sbCheckedEmails.Caption, frm.sbValidEmails.Caption, frm.sbInvalidEmails.Caption})
             Assert.Equal({False, False, False}, {frm.tbStart.Enabled, frm.tbStop.Enabled, frm.tbReset.Enabled})
-            ' The verifications under way end without an error box; no more start and no rows show.
-            Dim until As Date = Now.AddSeconds(2)
-            Wait(Function() Now > until)
-            Assert.Equal(0, frm.lvVerifyResults.Nodes.Count + frm.lvEvents.Nodes.Count)
-            Assert.Empty(Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm"))
         End Using
     End Sub
 

@@ -183,7 +183,8 @@ Public Class ViewerJobTests
 
     <Fact>
     Public Sub ThePrintMenuSetsUpPreviewsAndPrintsTheText()
-        Dim token As String = Guid.NewGuid().ToString("N")
+        ' Digits only: pdftotext drops ligatures such as "ff" from a printed token.
+        Dim token As String = CStr(Now.Ticks)
         Using frm As New frmMain
             frm.Show()
             InViewer(frm, frm.ViewPreviouslySavedVerifiedResults,
