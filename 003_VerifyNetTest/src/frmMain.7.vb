@@ -49,11 +49,8 @@ Partial Public Class frmMain
     Private Sub StartVerifyProcess()
         On Error Resume Next
         Threads = CInt(GetSetting("PowerEmailVerifier", "Settings", "Threads", "50"))
-        DnsServer = GetDnsServer()
         Helo = GetSetting("PowerEmailVerifier", "Settings", "SmtpHeloDomain", "mail.com")
         FromEmail = GetSetting("PowerEmailVerifier", "Settings", "SmtpFromAddress", "test@mail.com")
-        SmtpTo = CInt(GetSmtpTOSetting())
-        DnsTo = CInt(GetDnsTOSetting())
         ' AutoSave adds the file names straight to this folder path.
         TempFilePath = GetSetting("PowerEmailVerifier", "Settings", "TempPath", Application.StartupPath & "\")
         If TempFilePath.EndsWith("\") = False Then TempFilePath = TempFilePath & "\"
