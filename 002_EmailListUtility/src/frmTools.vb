@@ -25,7 +25,6 @@ Public Class frmTools
         Opacity = Opacity - 0.1
         If Opacity = 0 Then
             blnClose = True
-            Timer.Enabled = False
             Close()
         End If
         
