@@ -68,11 +68,8 @@ namespace DevExpress.XtraTreeList.Columns
 
         public int Count { get { return List.Count; } }
         public TreeListColumn this[int index] { get { return List[index]; } }
-        /// <summary>The column of this field name, else of this caption; Nothing when there is none.</summary>
-        public TreeListColumn this[string name]
-        {
-            get { return List.FirstOrDefault(c => c.FieldName == name) ?? List.FirstOrDefault(c => c.Caption == name); }
-        }
+        /// <summary>The column of this field name; Nothing when there is none.</summary>
+        public TreeListColumn this[string name] { get { return List.FirstOrDefault(c => c.FieldName == name); } }
 
         public void AddRange(TreeListColumn[] columns)
         {
@@ -159,8 +156,8 @@ namespace DevExpress.XtraTreeList
         public void BeginInit() { }
         public void EndInit() { }
 
-        /// <summary>Adds a row of a copy of the values (one a column); the grid is flat, so the parent is not used.</summary>
-        public TreeListNode AppendNode(object nodeData, TreeListNode parentNode)
+        /// <summary>Adds a row of a copy of the values (one a column); the grid is flat, so the parent and images are not used.</summary>
+        public TreeListNode AppendNode(object nodeData, int parentNodeId, int imageIndex, int selectImageIndex, int stateImageIndex)
         {
             TreeListNode node;
             lock (Nodes.List)
@@ -171,16 +168,6 @@ namespace DevExpress.XtraTreeList
             }
             Changed();
             return node;
-        }
-
-        public TreeListNode AppendNode(object nodeData, int parentNodeId)
-        {
-            return AppendNode(nodeData, null);
-        }
-
-        public TreeListNode AppendNode(object nodeData, int parentNodeId, int imageIndex, int selectImageIndex, int stateImageIndex)
-        {
-            return AppendNode(nodeData, null);
         }
 
         internal void ClearNodes()
