@@ -80,7 +80,6 @@ namespace DevExpress.XtraBars.Docking
         public Control Form { get; set; }
         public List<DockPanel> RootPanels { get; } = new List<DockPanel>();
 
-        public DockManager() { }
         public DockManager(IContainer container) { container.Add(this); }
 
         public void BeginInit() { }

@@ -21,7 +21,6 @@ namespace DevExpress.LookAndFeel
     {
         public UserLookAndFeel LookAndFeel { get; } = new UserLookAndFeel();
 
-        public DefaultLookAndFeel() { }
         public DefaultLookAndFeel(IContainer container) { container.Add(this); }
     }
 }

@@ -19,7 +19,6 @@ namespace DevExpress.Utils
     {
         public List<Image> Images = new List<Image>();
 
-        public ImageCollection() { }
         public ImageCollection(IContainer container) { container.Add(this); }
 
         /// <summary>Nothing (an empty resource) leaves the collection empty.</summary>

@@ -90,7 +90,6 @@ namespace DevExpress.XtraBars
         public Bar StatusBar { get; set; }
         public int MaxItemId { get; set; }
 
-        public BarManager() { }
         public BarManager(IContainer container) { container.Add(this); }
 
         public void BeginInit() { }
