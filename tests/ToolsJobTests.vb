@@ -11,7 +11,7 @@ Public Class ToolsJobTests
     Public Sub New()
         a = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         b = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        target = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        target = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & " (2).txt")
         File.WriteAllLines(a, {"carol@c.lan", "alice@a.lan", "carol@c.lan"})
         File.WriteAllLines(b, {"bob@b.lan", "alice@a.lan"})
     End Sub
