@@ -9,7 +9,15 @@ using DevExpress.Utils;
 
 namespace DevExpress.XtraEditors
 {
-    public class XtraForm : Form { }
+    /// <summary>A form that shows the default skin from its Load on.</summary>
+    public class XtraForm : Form
+    {
+        protected override void OnLoad(System.EventArgs e)
+        {
+            base.OnLoad(e);
+            UserLookAndFeel.Paint(this);
+        }
+    }
 
     /// <summary>A Button showing image ImageIndex of ImageList (an ImageCollection or an ImageList).</summary>
     public class SimpleButton : Button
