@@ -298,13 +298,19 @@ Public Class DialogJobTests
 
     <Fact>
     Public Sub EachThemeItemChecksItselfAloneAndSetsItsSkin()
+        Dim looks As New List(Of Drawing.Color)
         Using main As New frmMain
             main.Show()
             For Each item As DevExpress.XtraBars.BarCheckItem In Themes(main)
                 ViewerJobTests.Press(main, item)
                 Assert.Equal(item.Caption & " / " & item.Caption, Shows(main))
+                looks.Add(main.BackColor)
             Next
+            ViewerJobTests.InForm(Of frmWhois)(Sub() ViewerJobTests.Press(main, main.BarButtonItem32), Sub(dlg) looks.Add(dlg.BackColor))
         End Using
+        ' Each skin colours the main window its own way; a window opened later takes the last.
+        Assert.Equal(9, looks.Distinct().Count())
+        Assert.Equal(looks(8), looks(9))
     End Sub
 
     ''' <summary>Starts the program through Program.Main ("Try It" on the reminder), runs use on the

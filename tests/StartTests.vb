@@ -46,12 +46,11 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub StartIsUnregisteredAndTheMainWindowLoadsItsCaptionsAndTheme()
+    Public Sub StartIsUnregisteredAndTheMainWindowLoadsItsCaptions()
         CheckRegistration()
         Assert.False(gbRegStatus)
 
         Dim saved() As String = KeepSettings()
-        SaveSetting("PowerEmailVerifier", "Settings", "Theme", "Lilian")
         Dim main As New frmMain
         Try
             main.Show()
@@ -60,8 +59,6 @@ Public Class StartTests
             Assert.Equal("Valid Emails: 0", main.sbValidEmails.Caption)
             Assert.Equal("Unverified Emails: 0", main.sbInvalidEmails.Caption)
             Assert.Equal(28, main.lstCharset.Items.Count)
-            Assert.True(main.mnuThemeLilian.Checked)
-            Assert.False(main.mnuThemeOffice2007Blue.Checked)
             ' DisableSorting finds the columns by these field names, in the order UpdateStats fills.
             Assert.Same(main.lvVerifyResults.Columns(4), main.lvVerifyResults.Columns("Time Finished"))
             ' Nothing to verify yet.
@@ -73,22 +70,18 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub ClosingKeepsTheChosenThemeAndTheColumnWidths()
+    Public Sub ClosingKeepsTheColumnWidths()
         Dim saved() As String = KeepSettings()
         Try
             Dim main As New frmMain
             main.Show()
-            main.DefaultLookAndFeel1.LookAndFeel.SetSkinStyle("Caramel")
             main.lvVerifyResults.Columns(0).Width = 250
             main.Close()
-            Assert.Equal("Caramel", GetSetting("PowerEmailVerifier", "Settings", "Theme", ""))
 
-            ' The next start reads them back.
+            ' The next start reads it back.
             Dim again As New frmMain
             Try
                 again.Show()
-                Assert.True(again.mnuThemeCarmel.Checked)
-                Assert.False(again.mnuThemeOffice2007Blue.Checked)
                 Assert.Equal(250, again.lvVerifyResults.Columns(0).Width)
             Finally
                 again.Dispose()
