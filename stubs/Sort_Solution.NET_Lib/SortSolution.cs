@@ -25,10 +25,11 @@ namespace Sort_Solution.NET_Lib {
         public event FinishedEventHandler Finished;
         public event ErrorOccurredEventHandler ErrorOccurred;
 
-        /// <summary>Statements such as InputFile(...) KEY(Generic,ASC,1,0,0), one or several to a line; a file name runs to its line's last ')'.</summary>
+        /// <summary>Statements such as InputFile(...) KEY(Generic,ASC,1,0,0), one or several to a line. A file name runs to
+        /// the ')' that the line's end or the next statement follows, so it may hold parentheses.</summary>
         public string Profile { get; set; }
 
-        static readonly Regex Statement = new Regex(@"\G\s*(\w+)\s*\(((?<=(?i:File)\s*\()[^\r\n]*|(?:""[^""]*""|[^"")])*)\)\s*");
+        static readonly Regex Statement = new Regex(@"\G\s*(\w+)\s*\(((?<=(?i:File)\s*\()[^\r\n]*?(?=\)\s*(?:\w+\s*\(|$))|(?:""[^""]*""|[^"")])*)\)\s*");
         static readonly Regex Argument = new Regex(@"\s*(""[^""]*""|[^,]*?)\s*(,|$)");
         static readonly Regex Line = new Regex(@"[^\r\n]*(\r\n|\n|\r)|[^\r\n]+$");
         // Bytes pass through unchanged.
