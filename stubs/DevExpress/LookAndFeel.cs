@@ -4,7 +4,6 @@
 using System.Collections.Generic;
 using System.ComponentModel;
 using System.Drawing;
-using System.Linq;
 using System.Windows.Forms;
 using DevExpress.XtraEditors;
 
@@ -14,7 +13,7 @@ namespace DevExpress.LookAndFeel
 
     public class UserLookAndFeel
     {
-        /// <summary>The look of every DefaultLookAndFeel, which each XtraForm shows, open now or later.</summary>
+        /// <summary>The look of every DefaultLookAndFeel: each XtraForm shows it, open now or later.</summary>
         internal static readonly UserLookAndFeel Default = new UserLookAndFeel();
         // Back and fore colours by skin name; any other name keeps the plain look (empty colours).
         static readonly Dictionary<string, Color[]> Skins = new Dictionary<string, Color[]>
@@ -38,24 +37,21 @@ namespace DevExpress.LookAndFeel
         public void SetSkinStyle(string skinName)
         {
             SkinName = skinName;
-            if (this == Default) foreach (var form in Application.OpenForms.OfType<XtraForm>()) Paint(form);
+            if (this == Default) foreach (Form form in Application.OpenForms) if (form is XtraForm) Paint(form);
         }
 
         /// <summary>Gives the form, its bars and grids the colours of the default skin.</summary>
-        internal static void Paint(Form form)
+        internal static void Paint(Control control, Color[] skin = null)
         {
-            Color[] skin;
-            Skins.TryGetValue(Default.SkinName ?? "", out skin);
+            if (skin == null) Skins.TryGetValue(Default.SkinName ?? "", out skin);
             skin = skin ?? new Color[2];
-            form.BackColor = skin[0];
-            form.ForeColor = skin[1];
-            Paint(form, skin);
-        }
-
-        static void Paint(Control control, Color[] skin)
-        {
             var bar = control as ToolStrip;
             var grid = control as DataGridView;
+            if (control is Form)
+            {
+                control.BackColor = skin[0];
+                control.ForeColor = skin[1];
+            }
             if (bar != null)
             {
                 // ToolStrip's colours hide Control's, and an empty ForeColor draws no text; Mono's own
