@@ -1,5 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
 Imports System.Threading
 Imports Verify_Net_Test
 
@@ -30,19 +28,8 @@ Public Class NetworkTests
         Assert.Equal(Tuple.Create("No dns server was specified", True), Ask(query))
     End Sub
 
-    <Fact>
-    Public Sub DnsQueryTimesOutWhenTheServerIsSilent()
-        Using silent As New UdpClient(New IPEndPoint(IPAddress.Parse("127.0.0.254"), 53))
-            Dim query As New DnsQuery With {.NameServer = "127.0.0.254", .Query = MailHostFixture.Domain,
-                                            .Query_Type = DnsQuery.QueryType.MX, .TimeOut = 1}
-
-            Dim result = Ask(query)
-            Assert.True(result.Item2)
-            Assert.Contains("timed out", result.Item1)
-        End Using
-    End Sub
-
-    ' A valid and a refused address: the Check One test (DialogJobTests).
+    ' A valid and a refused address, and a DNS server that stays silent: the Check One tests
+    ' (DialogJobTests).
     <Theory>
     <InlineData("carol@nowhere.lan", EmailVerify.ERROR_CODE.INVALID_HOST_NAME)>
     <InlineData("carol@verify", EmailVerify.ERROR_CODE.INVALID_EMAIL_SYNTAX)>
