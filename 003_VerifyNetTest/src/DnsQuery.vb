@@ -287,12 +287,6 @@ Public Class DnsQuery
             objResponse.Answers = objAnswer
             For flg = 0 To objResponse.Answers.Length - 1
                 objResponse.Answers(flg) = getAnswer(intLoc)
-                If objResponse.Answers(flg).Type = CType(255, QueryType) Then
-                    mResponse = objResponse
-                    ToTimer.Enabled = False
-                    RaiseEvent Finished(msRequestID, "", False)
-                    Exit Sub
-                End If
             Next
         End If
         '   Decode Authority Section
@@ -301,12 +295,6 @@ Public Class DnsQuery
             objResponse.Authorities = objAnswer
             For flg = 0 To objResponse.Authorities.Length - 1
                 objResponse.Authorities(flg) = getAnswer(intLoc)
-                If objResponse.Authorities(flg).Type = CType(255, QueryType) Then
-                    mResponse = objResponse
-                    ToTimer.Enabled = False
-                    RaiseEvent Finished(msRequestID, "", False)
-                    Exit Sub
-                End If
             Next
         End If
         '   Decode Additional Section
@@ -315,12 +303,6 @@ Public Class DnsQuery
             objResponse.Additionals = objAnswer
             For flg = 0 To objResponse.Additionals.Length - 1
                 objResponse.Additionals(flg) = getAnswer(intLoc)
-                If objResponse.Additionals(flg).Type = CType(255, QueryType) Then
-                    mResponse = objResponse
-                    ToTimer.Enabled = False
-                    RaiseEvent Finished(msRequestID, "", False)
-                    Exit Sub
-                End If
             Next
         End If
         mResponse = objResponse
@@ -430,6 +412,8 @@ Public Class DnsQuery
                 '  Get Host answer
                 Return getHostAnswer(intLoc, strName)
             Case Else
+                '  Skip type, class, TTL, data length and the data itself
+                intLoc += 10 + ToInt(byteData, intLoc + 8)
                 Return New UnknownAnswer
         End Select
     End Function
@@ -439,8 +423,8 @@ Public Class DnsQuery
         Dim intStart As Integer = intLoc
         Do While True
             '   End of messge
-            If byteData(intLoc) = CByte(192) Then
-                Dim intKey As Integer = byteData(intLoc + 1)
+            If byteData(intLoc) >= CByte(192) Then
+                Dim intKey As Integer = (byteData(intLoc) And 63) * 256 + byteData(intLoc + 1)
                 '   A compression pointer refers to a name written earlier in the message
                 If intKey < intStart Then
                     Dim strNextName As String = getName(intKey)

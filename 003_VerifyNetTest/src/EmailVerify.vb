@@ -49,7 +49,7 @@ Public Class EmailVerify
 
 #Region " Vars "
 
-    Public ChecksPerformed As Short
+    Public ChecksPerformed As Integer
 
     Private msHelo As String
     Private miPort As Short
@@ -193,8 +193,6 @@ Public Class EmailVerify
         mbValidEmail = False
         miMxRecIndex = 0
 
-        ' ChecksPerformed is a Short, so the call after it reaches 32,767 overflows. That error
-        ' jumps to Err_Proc.
         ChecksPerformed = ChecksPerformed + 1
 
         ' Check for valid email address
@@ -228,7 +226,8 @@ Err_Proc:
         oTimer.Enabled = False
         miStep = 0
         RaiseEvent DebugErrors(Err.Description, "SendMail")
-        oSMTP.Disconnect()
+        ' An earlier result may have released the socket.
+        If oSMTP IsNot Nothing Then oSMTP.Disconnect()
 
     End Sub
 
@@ -718,13 +717,14 @@ Err_Proc:
         On Error Resume Next
         msMxRecords.Clear()
 
-        ' Each answer's ToString is used directly as the host name for Connect. The first record
-        ' is tried first, and the timer handler moves on through the rest.
-        ' A failed query leaves no response.
-        If rec IsNot Nothing AndAlso rec.Answers IsNot Nothing Then
+        ' Each MX answer's ToString is used directly as the host name for Connect. The first record
+        ' is tried first, and the timer handler moves on through the rest. Other answers, such as
+        ' an alias record before the MX records, are passed over.
+        ' A failed query leaves no response, and an answer without MX records gives none either.
+        If rec IsNot Nothing AndAlso rec.Answers IsNot Nothing AndAlso Array.Exists(rec.Answers, Function(a) a.Type = DnsQuery.QueryType.MX) Then
 
             For x = 0 To rec.Answers.Length - 1
-                msMxRecords.Add(rec.Answers(x).ToString)
+                If rec.Answers(x).Type = DnsQuery.QueryType.MX Then msMxRecords.Add(rec.Answers(x).ToString)
             Next
             miDnsRetrys = 0
             miMxRecIndex = 0

@@ -65,6 +65,8 @@ public class MailHost {
 
     // A query: 12-byte header, one question (labels, then type and class). The answer repeats
     // the header's id and the question, then holds one MX record for a domain of the mailboxes.
+    // A name under such a domain (e.g. www.verify.lan) is an alias of it: as a resolver does, the
+    // answer then holds the alias record (CNAME) first, and the MX record of the domain after it.
     private void ServeDns() {
         try {
             while (true) {
@@ -78,15 +80,25 @@ public class MailHost {
                 }
                 int type = query[end + 1] * 256 + query[end + 2];
                 end += 5;
-                bool mx = type == 15 && domains.Contains(string.Join(".", labels));
+                string name = string.Join(".", labels);
+                string target = domains.FirstOrDefault(d => name.EndsWith("." + d, StringComparison.OrdinalIgnoreCase));
+                bool mx = type == 15 && (domains.Contains(name) || target != null);
                 var answer = new MemoryStream();
                 answer.Write(query, 0, 2);
-                answer.Write(new byte[] { 0x81, 0x80, 0, 1, 0, (byte)(mx ? 1 : 0), 0, 0, 0, 0 }, 0, 10);
+                answer.Write(new byte[] { 0x81, 0x80, 0, 1, 0, (byte)(mx ? (target != null ? 2 : 1) : 0), 0, 0, 0, 0 }, 0, 10);
                 answer.Write(query, 12, end - 12);
                 if (mx) {
+                    int owner = 12;
+                    if (target != null) {
+                        byte[] data = target.Split('.').SelectMany(l => new[] { (byte)l.Length }.Concat(Encoding.ASCII.GetBytes(l))).Concat(new byte[] { 0 }).ToArray();
+                        // name: pointer to the question's name; type CNAME, class IN, TTL 3600; the domain's name
+                        answer.Write(new byte[] { 0xC0, 12, 0, 5, 0, 1, 0, 0, 0x0E, 0x10, 0, (byte)data.Length }, 0, 12);
+                        owner = (int)answer.Length;
+                        answer.Write(data, 0, data.Length);
+                    }
                     byte[] host = Encoding.ASCII.GetBytes(MailHostName);
-                    // name: pointer to the question's name; type MX, class IN, TTL 3600
-                    answer.Write(new byte[] { 0xC0, 12, 0, 15, 0, 1, 0, 0, 0x0E, 0x10, 0, (byte)(host.Length + 4), 0, 10, (byte)host.Length }, 0, 15);
+                    // name: pointer to the question's name or the alias record's domain; type MX, class IN, TTL 3600
+                    answer.Write(new byte[] { (byte)(0xC0 | owner >> 8), (byte)owner, 0, 15, 0, 1, 0, 0, 0x0E, 0x10, 0, (byte)(host.Length + 4), 0, 10, (byte)host.Length }, 0, 15);
                     answer.Write(host, 0, host.Length);
                     answer.WriteByte(0);
                 }
