@@ -65,6 +65,7 @@ Public Class SDSocket
         Try
             cSocket.Connect(cIPEndPoint)
         Catch ex As Exception
+            cSocket.Close()
             Me.Disconnect()
             Exit Sub
         End Try
@@ -138,11 +139,15 @@ Public Class SDSocket
         Dim cMsgString As String
 
         Do Until cIsConnected = False
-            cMsgAvailable = cSocket.Available
+            ' Disconnect may close and release the socket just after the check above.
+            Try
+                cMsgAvailable = cSocket.Available
+            Catch ex As Exception
+                Me.Disconnect()
+                Exit Do
+            End Try
             If cMsgAvailable > 0 Then
-                ' The upper bound is cMsgAvailable, so the buffer has one extra zero byte and the
-                ' decoded string ends with one extra character.
-                ReDim cMsgBuffer(cMsgAvailable)
+                ReDim cMsgBuffer(cMsgAvailable - 1)
 
                 Try
                     cSocket.Receive(cMsgBuffer, cMsgAvailable, SocketFlags.None)
@@ -153,9 +158,8 @@ Public Class SDSocket
 
                 cMsgString = System.Text.Encoding.Default.GetString(cMsgBuffer)
                 RemovePing(cMsgString)
-                ' A length of 1 means only that trailing character is left, as after a read that
-                ' held nothing but pings, so no event is raised.
-                If cMsgString.Length > 1 Then
+                ' A read that held nothing but pings leaves nothing, so no event is raised.
+                If cMsgString.Length > 0 Then
                     RaiseEvent DataArrived(Me, cMsgString)
                 End If
             End If
@@ -215,13 +219,17 @@ Public Class Udp_Lib
     End Sub
 
     Private Sub GetData()
-        ' Errors are ignored here, so DataArrival can be raised with Nothing. It is always raised
-        ' on this background thread.
+        ' A failed receive raises onError, a reply DataArrival. Either is raised on this
+        ' background thread.
         On Error Resume Next
         Dim MyEp As IPEndPoint = New IPEndPoint(IPAddress.Any, 0)
         Dim Data() As Byte = UDP_Client.Receive(MyEp)
         UDP_Client.Close()
-        RaiseEvent DataArrival(Data)
+        If Data Is Nothing Then
+            RaiseEvent onError(Err.Description)
+        Else
+            RaiseEvent DataArrival(Data)
+        End If
     End Sub
 
     Public Event DataArrival(ByVal Data() As Byte)
