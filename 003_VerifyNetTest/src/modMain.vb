@@ -5,8 +5,8 @@ Module modMain
     Public gbRegStatus As Boolean
     Public gCompanyName As String
 
-    Declare Sub Sleep Lib "kernel32" Alias "Sleep" (ByVal dwMilliseconds As Long)
-    Declare Function LockWindowUpdate Lib "User32" Alias "LockWindowUpdate" (ByVal hwndLock As Long) As Long
+    Declare Sub Sleep Lib "kernel32" Alias "Sleep" (ByVal dwMilliseconds As Integer)
+    Declare Function LockWindowUpdate Lib "User32" Alias "LockWindowUpdate" (ByVal hwndLock As IntPtr) As Integer
 
     Public fProgress As frmProgress
 
@@ -53,7 +53,12 @@ Module modMain
         End If
 
         If Left(sRecord, 1) = "<" And Right(sRecord, 1) = ">" Then
-            GetEmailFromMailListRecord = Mid(sRecord, 2, Len(sRecord) - 2)
+            tsEmail = Mid(sRecord, 2, Len(sRecord) - 2)
+            If IsEMailAddress(tsEmail, tsReason) Then
+                GetEmailFromMailListRecord = tsEmail
+            Else
+                GetEmailFromMailListRecord = ""
+            End If
             Exit Function
         ElseIf sRecord Like "*<*@*>" Then
             x = Split(Replace(sRecord, ">", "", 1, Len(sRecord), vbTextCompare), "<")
