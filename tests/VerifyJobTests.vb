@@ -134,6 +134,10 @@ Public Class VerifyJobTests
             Assert.Equal("IN-VALID", byAddress("carol@nowhere.lan")(1))
             Assert.Contains("nowhere.lan", byAddress("carol@nowhere.lan")(2))
             Assert.Matches("^\d+:\d\d:\d\d", byAddress("carol@nowhere.lan")(4))
+            ' The valid address was only asked for: no message was sent to it.
+            Dim alice As String = frm.VerifyList.Single(Function(r) r.EmailAddress = "alice@verify.lan").SessionLog
+            Assert.Contains("C: RCPT TO:<alice@verify.lan>", alice)
+            Assert.DoesNotContain("C: DATA", alice)
             ' Each row's tag is the index of its address in VerifyList.
             For i As Integer = 0 To 2
                 Assert.Equal(Rows(frm.lvVerifyResults)(i)(0), frm.VerifyList(CInt(frm.lvVerifyResults.Nodes(i).Tag)).EmailAddress)
@@ -157,6 +161,17 @@ Public Class VerifyJobTests
             ' The session ends once, its sound played without an error box.
             Assert.Equal({"Verify Process Started...", "Verify Process Finished..."}, Rows(frm.lvEvents).Select(Function(r) r(1)))
             Assert.Empty(Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnAddressWhoseLookupFailsIsCountedAndTheRunEnds()
+        ' No DNS server answers there: every lookup fails.
+        Environment.SetEnvironmentVariable("EASENDMAIL_DNS", "127.0.0.54")
+        Using frm As New frmMain
+            Assert.Empty(EmailListUtilityTests.Messages(Sub() Verify(frm, "alice@verify.lan", "bob@verify.lan")))
+            Assert.Equal("Unverified Emails: 2", frm.sbInvalidEmails.Caption)
+            Assert.All(Rows(frm.lvVerifyResults), Sub(r) Assert.Equal("IN-VALID", r(1)))
         End Using
     End Sub
 

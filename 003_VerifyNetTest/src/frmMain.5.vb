@@ -379,12 +379,18 @@ saveinvalids:
     ''' Tries each mail server of the address's domain in the order returned. A failure on any
     ''' server except the last jumps to the next one. The first success, or the failure on the last
     ''' server, is recorded, and then Exit For ends the loop, so each address is counted and marked
-    ''' finished once.
+    ''' finished once. A lookup that fails leaves one empty entry, whose turn records the lookup's
+    ''' error as the address's failure.
     ''' </summary>
     Private Sub ProcessNextMxServer(ByVal index As Integer)
 
         Try
-            Dim dpt() As SmtpServer = DnsQueryEx.QueryServers(VerifyList(index).EmailAddress)
+            Dim dpt() As SmtpServer = {Nothing}
+            Dim oLookupException As Exception = Nothing
+            Try
+                dpt = DnsQueryEx.QueryServers(VerifyList(index).EmailAddress)
+            Catch oLookupException
+            End Try
             Dim ex As SmtpClientAsyncResult = Nothing
             Dim tcl As Integer = 0
             Dim i As Integer
@@ -406,14 +412,19 @@ saveinvalids:
                 'ind avant j'avais oublié de le mettre...
                 oMail.Charset = m_arCharset(lstCharset.SelectedIndex, 1)
                 oMail.TextBody = "no body"
-                pl.HeloDomain = Helo
-                pl.MailFrom = FromEmail
+                If pl IsNot Nothing Then
+                    pl.HeloDomain = Helo
+                    pl.MailFrom = FromEmail
+                End If
                 Try
-                    oClient.SendMail(pl, oMail)
+                    If pl Is Nothing Then Throw oLookupException
+                    ' Only asks the server to take the recipient (MAIL FROM, RCPT TO): no message
+                    ' is sent.
+                    oClient.TestRecipients(pl, oMail)
                     'sleep not needed with Verify command
                     Interlocked.Increment(m_nsuccess)
-                    ' Reaching this line only means SendMail returned without an exception from
-                    ' this server.
+                    ' Reaching this line only means TestRecipients returned without an exception
+                    ' from this server.
                     VerifyList(index).Comments = "250 Sender OK"
                     VerifyList(index).ValidAddress = True
                     ' Indexes are collected only when registered, matching AutoSave, which stops

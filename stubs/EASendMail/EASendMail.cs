@@ -97,12 +97,25 @@ namespace EASendMail {
             var body = new TextPart("plain");
             body.SetText(mail.Charset, mail.TextBody);
             message.Body = body;
+            Converse(server, client => client.Send(message, new MailboxAddress("", server.MailFrom), message.To.Mailboxes));
+        }
+
+        /// <summary>Connects as SendMail does and asks the server to take each recipient (MAIL
+        /// FROM, then RCPT TO), then quits: no message is sent.</summary>
+        public void TestRecipients(SmtpServer server, SmtpMail mail) {
+            Converse(server, client => {
+                client.Ask("MAIL FROM:<" + server.MailFrom + ">");
+                foreach (MailAddress to in mail.To) client.Ask("RCPT TO:<" + to.Address + ">");
+            });
+        }
+
+        private void Converse(SmtpServer server, Action<Client> talk) {
             var log = new MemoryStream();
-            using (var client = new MailKit.Net.Smtp.SmtpClient(new ProtocolLogger(log, true))) {
+            using (var client = new Client(new ProtocolLogger(log, true))) {
                 try {
                     client.LocalDomain = server.HeloDomain;
                     client.Connect(server.Server, 25, SecureSocketOptions.None);
-                    client.Send(message, new MailboxAddress("", server.MailFrom), message.To.Mailboxes);
+                    talk(client);
                     client.Disconnect(true);
                 } catch (SmtpCommandException e) {
                     try {
@@ -113,6 +126,19 @@ namespace EASendMail {
                     throw new SmtpTerminatedException(e.Message, e);
                 } finally {
                     SmtpConversation = Encoding.UTF8.GetString(log.ToArray());
+                }
+            }
+        }
+
+        /// <summary>MailKit's client, whose one-command call TestRecipients uses.</summary>
+        private class Client : MailKit.Net.Smtp.SmtpClient {
+            public Client(IProtocolLogger logger) : base(logger) { }
+
+            /// <summary>Sends the command; a refusal throws as a refused recipient does in Send.</summary>
+            public void Ask(string command) {
+                SmtpResponse reply = SendCommand(command);
+                if ((int)reply.StatusCode >= 400) {
+                    throw new SmtpCommandException(SmtpErrorCode.RecipientNotAccepted, reply.StatusCode, reply.Response);
                 }
             }
         }
