@@ -103,6 +103,8 @@ Public Class ViewerJobTests
             frm.Show()
             Assert.Equal({"No results to view!,"}, InViewer(frm, frm.mnuViewCurrentVerifiedResults, Sub(v) Assert.True(False, "a viewer opened")))
             VerifyJobTests.Verify(frm, "alice@verify.lan", "nobody@verify.lan")
+            ' A server's reply may hold commas and quotes.
+            frm.VerifyList.Single(Function(r) r.EmailAddress = "nobody@verify.lan").Comments = "550 ""nobody"": no such user, sorry"
 
             InViewer(frm, frm.mnuViewCurrentVerifiedResults,
                      Sub(v)
@@ -112,7 +114,7 @@ Public Class ViewerJobTests
                          Assert.Equal(5, lines.Length)
                          Assert.Matches("^Email +\| Status ", lines(2))
                          Assert.Matches("^alice@verify\.lan +\| VALID +\| 250 .+\| localhost ", lines(3))
-                         Assert.Matches("^nobody@verify\.lan +\| IN-VALID +\| 550 ", lines(4))
+                         Assert.Matches("^nobody@verify\.lan +\| IN-VALID +\| 550 ""nobody"": no such user, sorry +\| localhost ", lines(4))
 
                          Press(v, v.tbFindReplace)
                          Using find As FindNote = Application.OpenForms.OfType(Of FindNote)().Single()

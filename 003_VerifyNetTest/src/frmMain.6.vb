@@ -163,11 +163,12 @@ Partial Public Class frmMain
             Else
                 Status = "IN-VALID"
             End If
-            ' Fields are joined without quoting, so a comma inside a field adds a column when
-            ' the file is read back.
-            CurrentLine = VerifyList(L).EmailAddress & "," & Status & "," & VerifyList(L).Comments & "," & VerifyList(L).MxServer & "," & VerifyList(L).TimeFinished
+            ' The comments hold the server's reply: one with a comma or a quote is quoted, its
+            ' quotes doubled, so it stays one column when the file is read back.
+            CurrentLine = VerifyList(L).EmailAddress & "," & Status & "," & If(VerifyList(L).Comments Like "*[,""]*", """" & Replace(VerifyList(L).Comments, """", """""") & """", VerifyList(L).Comments) & "," & VerifyList(L).MxServer & "," & VerifyList(L).TimeFinished
             ' Unfinished records are skipped, so the file can hold fewer rows than VerifyList.
-            If VerifyList(L).Finished = True Then            'Only write Addresses that have been verified
+            ' The header row of field names is marked Finished but is no address.
+            If VerifyList(L).Finished = True And Not (L = 0 And FirstRowContainsFeildNames) Then            'Only write Addresses that have been verified
                 Sw.WriteLine(CurrentLine)
             End If
         Next
