@@ -164,22 +164,32 @@ Public Class ViewerJobTests
         Dim saved As String = Path.Combine(dir, "results.rtf")
         Using frm As New frmMain
             frm.Show()
-            InViewer(frm, frm.ViewPreviouslySavedVerifiedResults,
+            Dim said As String() = InViewer(frm, frm.ViewPreviouslySavedVerifiedResults,
                      Sub(v)
                          Assert.Equal("", v.txtTextMessage.Text)
                          Accept(Sub() Press(v, v.tbOpen), Sub(dlg) FileName(dlg).Text = csv)
                          Assert.Matches("bob@verify\.lan +\| VALID +\| 250 Sender OK +\| localhost ", v.txtTextMessage.Text)
 
-                         ' Save As and Save write the text to the name chosen.
+                         ' Save As and Save write the text to the name chosen, given in Windows' form.
                          ' Mono's file dialog can hang on an OK while it still draws the pictures of a folder.
                          v.dlgSave.InitialDirectory = dir
-                         Accept(Sub() Press(v, v.mnuSaveAs), Sub(dlg) FileName(dlg).Text = saved)
+                         Accept(Sub() Press(v, v.mnuSaveAs), Sub(dlg) FileName(dlg).Text = dir & "\results.rtf")
                          Assert.Contains("bob@verify.lan", File.ReadAllText(saved))
                          v.txtTextMessage.Select(0, 0)
                          v.txtTextMessage.SelectedText = "checked "
                          Press(v, v.mnuSave)
                          Assert.Contains("checked ", File.ReadAllText(saved))
+
+                         ' A cancelled Open, or a file that can't be opened, leaves the text as it is.
+                         Using lock As New FileStream(csv, FileMode.Open, FileAccess.Read, FileShare.None)
+                             Accept(Sub() Press(v, v.tbOpen), Sub(dlg) FileName(dlg).Text = csv)
+                         End Using
+                         ' Without its OK button the dialog is closed, as Cancel does.
+                         Accept(Sub() Press(v, v.tbOpen), Sub(dlg) dlg.AcceptButton = Nothing)
+                         Assert.StartsWith("checked ", v.txtTextMessage.Text)
                      End Sub)
+            ' The error that kept the file shut is told.
+            Assert.Contains(said, Function(m) m.Contains(csv))
         End Using
     End Sub
 

@@ -94,21 +94,12 @@ Public Class CSVLogViewer
     End Sub
 
     Public Sub SaveAs()
-        Dim ipos As Integer
-        Dim lLengthOfFilename As Integer
-
         On Error Resume Next
 
         If (dlgSave.ShowDialog() = DialogResult.OK) Then
+            ' Save later writes to this same full name.
             Fname = dlgSave.FileName
             txtTextMessage.SaveFile(Fname)
-
-            ' Keeps only the part after the last backslash; with none, ipos is -1 and the whole
-            ' name is kept. Example: "dir\doc1.txt" gives ipos 3, length 12 - 4 = 8, "doc1.txt".
-            ' Save later writes to this bare name.
-            ipos = Fname.LastIndexOf("\")
-            lLengthOfFilename = Fname.Length - (ipos + 1)
-            Fname = Strings.Right(Fname, lLengthOfFilename)
 
             txtTextMessage.Modified = False
         End If
@@ -163,7 +154,7 @@ Public Class CSVLogViewer
             .FilterIndex = 0
             .CheckFileExists = True
             .CheckPathExists = True
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Exit Sub
             If Err.Number = 0 Then
                 mFileName = .FileName
                 LoadFile()
@@ -263,8 +254,15 @@ Public Class CSVLogViewer
         End If
         mFileType = CSV_FILETYPE.EFileTypes.CSVFileType
         OpenFile()
+        ' A file that cannot be opened is reported, and the text shown stays as it was.
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description, MsgBoxStyle.Critical, "File not opened")
+            Exit Sub
+        End If
 
         mFileCol = New Collection
+        ' Each file counts its own columns.
+        mColumnCount = 0
         i = 0
         Do While nextRow()
             mFileCol.Add(mLineAr)
