@@ -587,6 +587,8 @@ Partial Public Class frmMain
         Dim i As Integer
         ' False overwrites any existing file.
         outfile = New StreamWriter(FileName, False)
+        ' A file that cannot be opened is reported.
+        If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Critical)
         hdr = "Email,Status,Comments,MX Server,Time Finished"
         outfile.WriteLine(hdr)
         For i = 0 To VerifyList.Count - 1

@@ -45,7 +45,7 @@ Partial Public Class frmMain
         SaveFileDialog1.Title = "Save Verified Emails"
         SaveFileDialog1.Filter = "Email Address Files|*.txt"
         SaveFileDialog1.FileName = "ValidEmails"
-        SaveFileDialog1.ShowDialog()
+        If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         Dim sFileName As String
         sFileName = SaveFileDialog1.FileName
@@ -54,6 +54,11 @@ Partial Public Class frmMain
 
 
             Dim objStreamWriter As New StreamWriter(sFileName, False)
+            ' A file that cannot be opened is reported; nothing is written nor backed up.
+            If Err.Number <> 0 Then
+                MsgBox(Err.Description, MsgBoxStyle.Critical)
+                Exit Sub
+            End If
 
             For j = 0 To VerifyList.Count - 1
                 ' The header row is written first and unconditionally so the saved file keeps the
@@ -119,7 +124,7 @@ Partial Public Class frmMain
         SaveFileDialog1.Title = "Save Unverified Emails"
         SaveFileDialog1.Filter = "Email Address Files|*.txt"
         SaveFileDialog1.FileName = "UnverifiedEmails"
-        SaveFileDialog1.ShowDialog()
+        If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         Dim sFileName As String
         sFileName = SaveFileDialog1.FileName
@@ -127,6 +132,11 @@ Partial Public Class frmMain
         If sFileName <> "" Then
 
             Dim objStreamWriter As New StreamWriter(sFileName, False)
+            ' A file that cannot be opened is reported; nothing is written nor backed up.
+            If Err.Number <> 0 Then
+                MsgBox(Err.Description, MsgBoxStyle.Critical)
+                Exit Sub
+            End If
 
             For j = 0 To VerifyList.Count - 1
                 ' Same header handling as the verified save, so both files line up with the

@@ -151,6 +151,8 @@ Partial Public Class frmMain
         On Error Resume Next
         ' Append is False, so an existing file is overwritten rather than extended.
         Dim Sw As New StreamWriter(FileName, False)
+        ' A file that cannot be opened is reported.
+        If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Critical)
         ' The header is always written, so a session with no finished records still gives a
         ' one-line file.
         Dim Header As String = "Email,Status,Comments,MX Server,Time Finished"
