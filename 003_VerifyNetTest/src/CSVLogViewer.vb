@@ -386,6 +386,8 @@ Public Class CSVLogViewer
             Exit Function
         End If
         lPointer = 0
+        ' Each row gets its own array, so a blank line is an empty row, not the last row again.
+        ReDim mLineAr(0)
         sBuffer = LineInput(mFilePtr)
         sChar = ELeft(sBuffer, 1)
         Do Until sChar = ""
@@ -435,8 +437,7 @@ Public Class CSVLogViewer
             sField = ""
         End If
 
-        ' mColumnCount is only ever raised, here and nowhere else, so it holds the widest row seen
-        ' and is not reset when another file is loaded.
+        ' mColumnCount is only raised here, so it holds the widest row of the file being loaded.
         If lPointer > mColumnCount Then
             mColumnCount = lPointer
         End If
@@ -483,6 +484,8 @@ errOut:
         mFileName = GetSetting(My.Application.Info.Title, "Settings", "Filename", "")
         Dim sTemp As Object
         sTemp = Microsoft.VisualBasic.Command()
+        ' Read first, so a file named on the command line keeps the stored limit too.
+        MAXLINES = GetSetting(My.Application.Info.Title, "Settings", "MaximumLinesToRead", CStr(1000))
         ' A command-line argument overrides the saved file name. One quote is stripped from each
         ' end, so a quoted "log.csv" becomes log.csv.
         If sTemp <> "" Then
@@ -508,9 +511,6 @@ errOut:
         txtTextMessage.Font = VB6.FontChangeItalic(txtTextMessage.Font, GetSetting(My.Application.Info.Title, "Settings", "FontItalic", CStr(False)))
         txtTextMessage.Font = VB6.FontChangeName(txtTextMessage.Font, GetSetting(My.Application.Info.Title, "Settings", "FontName", "Courier New"))
         txtTextMessage.Font = VB6.FontChangeSize(txtTextMessage.Font, CDec(GetSetting(My.Application.Info.Title, "Settings", "FontSize", CStr(9))))
-        ' Until this runs MAXLINES keeps its initial 100000, so a file named on the command line,
-        ' loaded above, uses that limit rather than the stored one (default 1000).
-        MAXLINES = GetSetting(My.Application.Info.Title, "Settings", "MaximumLinesToRead", CStr(1000))
     End Sub
 
     Private Sub txtTextMessage_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTextMessage.TextChanged

@@ -348,7 +348,7 @@ Partial Public Class frmMain
         CrossThreadSetProgressBarValue((((m_nfailure + m_nsuccess) / VerifyList.Count) * 100))
 
         Dim TotalEmails As Integer = EmailQueue.Count
-        If Me.lvVerifyResults.Nodes.Count = 0 Then
+        If Me.lvVerifyResults.Nodes.Count = 0 And TotalEmails > 0 Then
             expandnode = True
         Else
             expandnode = False
@@ -484,6 +484,8 @@ Partial Public Class frmMain
         e.Graphics.FillRectangle(tmp, e.Bounds)
         Dim newBounds As New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height)
         e.Graphics.DrawString(e.CellText, e.Appearance.Font, tmp2, newBounds, e.Appearance.GetStringFormat)
+        tmp.Dispose()
+        tmp2.Dispose()
         ' Handled stops the grid from drawing the cell again over the gradient.
         e.Handled = True
     End Sub

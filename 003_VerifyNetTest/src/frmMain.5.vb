@@ -317,7 +317,8 @@ saveinvalids:
             If UseDomainExcludeList = True Then
                 For i = 0 To RemoveDomainList.Count - 1
                     sTest = RemoveDomainList(i)
-                    If sEmail.EndsWith(sTest, StringComparison.OrdinalIgnoreCase) Then Return True
+                    ' The domain itself or one of its subdomains: "mail.com" leaves "gmail.com" be.
+                    If sEmail.EndsWith("@" & sTest, StringComparison.OrdinalIgnoreCase) Or sEmail.EndsWith("." & sTest, StringComparison.OrdinalIgnoreCase) Then Return True
                 Next
             End If
 
