@@ -94,21 +94,12 @@ Public Class CSVLogViewer
     End Sub
 
     Public Sub SaveAs()
-        Dim ipos As Integer
-        Dim lLengthOfFilename As Integer
-
         On Error Resume Next
 
         If (dlgSave.ShowDialog() = DialogResult.OK) Then
+            ' Save later writes to this same full name.
             Fname = dlgSave.FileName
             txtTextMessage.SaveFile(Fname)
-
-            ' Keeps only the part after the last backslash; with none, ipos is -1 and the whole
-            ' name is kept. Example: "dir\doc1.txt" gives ipos 3, length 12 - 4 = 8, "doc1.txt".
-            ' Save later writes to this bare name.
-            ipos = Fname.LastIndexOf("\")
-            lLengthOfFilename = Fname.Length - (ipos + 1)
-            Fname = Strings.Right(Fname, lLengthOfFilename)
 
             txtTextMessage.Modified = False
         End If
@@ -163,7 +154,7 @@ Public Class CSVLogViewer
             .FilterIndex = 0
             .CheckFileExists = True
             .CheckPathExists = True
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Exit Sub
             If Err.Number = 0 Then
                 mFileName = .FileName
                 LoadFile()
@@ -263,8 +254,15 @@ Public Class CSVLogViewer
         End If
         mFileType = CSV_FILETYPE.EFileTypes.CSVFileType
         OpenFile()
+        ' A file that cannot be opened is reported, and the text shown stays as it was.
+        If Err.Number <> 0 Then
+            MsgBox(Err.Description, MsgBoxStyle.Critical, "File not opened")
+            Exit Sub
+        End If
 
         mFileCol = New Collection
+        ' Each file counts its own columns.
+        mColumnCount = 0
         i = 0
         Do While nextRow()
             mFileCol.Add(mLineAr)
@@ -388,6 +386,8 @@ Public Class CSVLogViewer
             Exit Function
         End If
         lPointer = 0
+        ' Each row gets its own array, so a blank line is an empty row, not the last row again.
+        ReDim mLineAr(0)
         sBuffer = LineInput(mFilePtr)
         sChar = ELeft(sBuffer, 1)
         Do Until sChar = ""
@@ -437,8 +437,7 @@ Public Class CSVLogViewer
             sField = ""
         End If
 
-        ' mColumnCount is only ever raised, here and nowhere else, so it holds the widest row seen
-        ' and is not reset when another file is loaded.
+        ' mColumnCount is only raised here, so it holds the widest row of the file being loaded.
         If lPointer > mColumnCount Then
             mColumnCount = lPointer
         End If
@@ -485,6 +484,8 @@ errOut:
         mFileName = GetSetting(My.Application.Info.Title, "Settings", "Filename", "")
         Dim sTemp As Object
         sTemp = Microsoft.VisualBasic.Command()
+        ' Read first, so a file named on the command line keeps the stored limit too.
+        MAXLINES = GetSetting(My.Application.Info.Title, "Settings", "MaximumLinesToRead", CStr(1000))
         ' A command-line argument overrides the saved file name. One quote is stripped from each
         ' end, so a quoted "log.csv" becomes log.csv.
         If sTemp <> "" Then
@@ -510,9 +511,6 @@ errOut:
         txtTextMessage.Font = VB6.FontChangeItalic(txtTextMessage.Font, GetSetting(My.Application.Info.Title, "Settings", "FontItalic", CStr(False)))
         txtTextMessage.Font = VB6.FontChangeName(txtTextMessage.Font, GetSetting(My.Application.Info.Title, "Settings", "FontName", "Courier New"))
         txtTextMessage.Font = VB6.FontChangeSize(txtTextMessage.Font, CDec(GetSetting(My.Application.Info.Title, "Settings", "FontSize", CStr(9))))
-        ' Until this runs MAXLINES keeps its initial 100000, so a file named on the command line,
-        ' loaded above, uses that limit rather than the stored one (default 1000).
-        MAXLINES = GetSetting(My.Application.Info.Title, "Settings", "MaximumLinesToRead", CStr(1000))
     End Sub
 
     Private Sub txtTextMessage_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTextMessage.TextChanged

@@ -348,7 +348,7 @@ Partial Public Class frmMain
         CrossThreadSetProgressBarValue((((m_nfailure + m_nsuccess) / VerifyList.Count) * 100))
 
         Dim TotalEmails As Integer = EmailQueue.Count
-        If Me.lvVerifyResults.Nodes.Count = 0 Then
+        If Me.lvVerifyResults.Nodes.Count = 0 And TotalEmails > 0 Then
             expandnode = True
         Else
             expandnode = False
@@ -484,6 +484,8 @@ Partial Public Class frmMain
         e.Graphics.FillRectangle(tmp, e.Bounds)
         Dim newBounds As New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height)
         e.Graphics.DrawString(e.CellText, e.Appearance.Font, tmp2, newBounds, e.Appearance.GetStringFormat)
+        tmp.Dispose()
+        tmp2.Dispose()
         ' Handled stops the grid from drawing the cell again over the gradient.
         e.Handled = True
     End Sub
@@ -587,6 +589,8 @@ Partial Public Class frmMain
         Dim i As Integer
         ' False overwrites any existing file.
         outfile = New StreamWriter(FileName, False)
+        ' A file that cannot be opened is reported.
+        If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Critical)
         hdr = "Email,Status,Comments,MX Server,Time Finished"
         outfile.WriteLine(hdr)
         For i = 0 To VerifyList.Count - 1
@@ -595,9 +599,12 @@ Partial Public Class frmMain
             Else
                 ResultHead = "IN-VALID"
             End If
-            actrec = VerifyList(i).EmailAddress & "," & ResultHead & "," & VerifyList(i).Comments & "," & VerifyList(i).MxServer & "," & VerifyList(i).TimeFinished
-            ' Only records marked Finished are written. Others are formatted and then dropped.
-            If VerifyList(i).Finished = True Then
+            ' Comments (the server's reply) with a comma or a quote are quoted, their quotes
+            ' doubled, so they stay in their column.
+            actrec = VerifyList(i).EmailAddress & "," & ResultHead & "," & If(VerifyList(i).Comments Like "*[,""]*", """" & Replace(VerifyList(i).Comments, """", """""") & """", VerifyList(i).Comments) & "," & VerifyList(i).MxServer & "," & VerifyList(i).TimeFinished
+            ' Only records marked Finished are written, and never the header row of field names.
+            ' Others are formatted and then dropped.
+            If VerifyList(i).Finished = True And Not (i = 0 And FirstRowContainsFeildNames) Then
                 outfile.WriteLine(actrec)
             End If
             fProgress.Count = i

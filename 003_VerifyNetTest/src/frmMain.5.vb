@@ -45,7 +45,7 @@ Partial Public Class frmMain
         SaveFileDialog1.Title = "Save Verified Emails"
         SaveFileDialog1.Filter = "Email Address Files|*.txt"
         SaveFileDialog1.FileName = "ValidEmails"
-        SaveFileDialog1.ShowDialog()
+        If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         Dim sFileName As String
         sFileName = SaveFileDialog1.FileName
@@ -54,6 +54,11 @@ Partial Public Class frmMain
 
 
             Dim objStreamWriter As New StreamWriter(sFileName, False)
+            ' A file that cannot be opened is reported; nothing is written nor backed up.
+            If Err.Number <> 0 Then
+                MsgBox(Err.Description, MsgBoxStyle.Critical)
+                Exit Sub
+            End If
 
             For j = 0 To VerifyList.Count - 1
                 ' The header row is written first and unconditionally so the saved file keeps the
@@ -119,7 +124,7 @@ Partial Public Class frmMain
         SaveFileDialog1.Title = "Save Unverified Emails"
         SaveFileDialog1.Filter = "Email Address Files|*.txt"
         SaveFileDialog1.FileName = "UnverifiedEmails"
-        SaveFileDialog1.ShowDialog()
+        If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         Dim sFileName As String
         sFileName = SaveFileDialog1.FileName
@@ -127,6 +132,11 @@ Partial Public Class frmMain
         If sFileName <> "" Then
 
             Dim objStreamWriter As New StreamWriter(sFileName, False)
+            ' A file that cannot be opened is reported; nothing is written nor backed up.
+            If Err.Number <> 0 Then
+                MsgBox(Err.Description, MsgBoxStyle.Critical)
+                Exit Sub
+            End If
 
             For j = 0 To VerifyList.Count - 1
                 ' Same header handling as the verified save, so both files line up with the
@@ -307,7 +317,8 @@ saveinvalids:
             If UseDomainExcludeList = True Then
                 For i = 0 To RemoveDomainList.Count - 1
                     sTest = RemoveDomainList(i)
-                    If sEmail.EndsWith(sTest, StringComparison.OrdinalIgnoreCase) Then Return True
+                    ' The domain itself or one of its subdomains: "mail.com" leaves "gmail.com" be.
+                    If sEmail.EndsWith("@" & sTest, StringComparison.OrdinalIgnoreCase) Or sEmail.EndsWith("." & sTest, StringComparison.OrdinalIgnoreCase) Then Return True
                 Next
             End If
 
@@ -379,12 +390,18 @@ saveinvalids:
     ''' Tries each mail server of the address's domain in the order returned. A failure on any
     ''' server except the last jumps to the next one. The first success, or the failure on the last
     ''' server, is recorded, and then Exit For ends the loop, so each address is counted and marked
-    ''' finished once.
+    ''' finished once. A lookup that fails leaves one empty entry, whose turn records the lookup's
+    ''' error as the address's failure.
     ''' </summary>
     Private Sub ProcessNextMxServer(ByVal index As Integer)
 
         Try
-            Dim dpt() As SmtpServer = DnsQueryEx.QueryServers(VerifyList(index).EmailAddress)
+            Dim dpt() As SmtpServer = {Nothing}
+            Dim oLookupException As Exception = Nothing
+            Try
+                dpt = DnsQueryEx.QueryServers(VerifyList(index).EmailAddress)
+            Catch oLookupException
+            End Try
             Dim ex As SmtpClientAsyncResult = Nothing
             Dim tcl As Integer = 0
             Dim i As Integer
@@ -406,14 +423,19 @@ saveinvalids:
                 'ind avant j'avais oublié de le mettre...
                 oMail.Charset = m_arCharset(lstCharset.SelectedIndex, 1)
                 oMail.TextBody = "no body"
-                pl.HeloDomain = Helo
-                pl.MailFrom = FromEmail
+                If pl IsNot Nothing Then
+                    pl.HeloDomain = Helo
+                    pl.MailFrom = FromEmail
+                End If
                 Try
-                    oClient.SendMail(pl, oMail)
+                    If pl Is Nothing Then Throw oLookupException
+                    ' Only asks the server to take the recipient (MAIL FROM, RCPT TO): no message
+                    ' is sent.
+                    oClient.TestRecipients(pl, oMail)
                     'sleep not needed with Verify command
                     Interlocked.Increment(m_nsuccess)
-                    ' Reaching this line only means SendMail returned without an exception from
-                    ' this server.
+                    ' Reaching this line only means TestRecipients returned without an exception
+                    ' from this server.
                     VerifyList(index).Comments = "250 Sender OK"
                     VerifyList(index).ValidAddress = True
                     ' Indexes are collected only when registered, matching AutoSave, which stops

@@ -151,6 +151,8 @@ Partial Public Class frmMain
         On Error Resume Next
         ' Append is False, so an existing file is overwritten rather than extended.
         Dim Sw As New StreamWriter(FileName, False)
+        ' A file that cannot be opened is reported.
+        If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Critical)
         ' The header is always written, so a session with no finished records still gives a
         ' one-line file.
         Dim Header As String = "Email,Status,Comments,MX Server,Time Finished"
@@ -163,11 +165,12 @@ Partial Public Class frmMain
             Else
                 Status = "IN-VALID"
             End If
-            ' Fields are joined without quoting, so a comma inside a field adds a column when
-            ' the file is read back.
-            CurrentLine = VerifyList(L).EmailAddress & "," & Status & "," & VerifyList(L).Comments & "," & VerifyList(L).MxServer & "," & VerifyList(L).TimeFinished
+            ' The comments hold the server's reply: one with a comma or a quote is quoted, its
+            ' quotes doubled, so it stays one column when the file is read back.
+            CurrentLine = VerifyList(L).EmailAddress & "," & Status & "," & If(VerifyList(L).Comments Like "*[,""]*", """" & Replace(VerifyList(L).Comments, """", """""") & """", VerifyList(L).Comments) & "," & VerifyList(L).MxServer & "," & VerifyList(L).TimeFinished
             ' Unfinished records are skipped, so the file can hold fewer rows than VerifyList.
-            If VerifyList(L).Finished = True Then            'Only write Addresses that have been verified
+            ' The header row of field names is marked Finished but is no address.
+            If VerifyList(L).Finished = True And Not (L = 0 And FirstRowContainsFeildNames) Then            'Only write Addresses that have been verified
                 Sw.WriteLine(CurrentLine)
             End If
         Next
