@@ -112,6 +112,7 @@ L0:
         If blnClose = False Then
             e.Cancel = True
             Timer.Interval = 60
+            Timer.SynchronizingObject = Me
             Timer.Enabled = True
         End If
     End Sub
