@@ -77,4 +77,16 @@ Public Class EmailListUtilityTests
         Assert.Equal({"Please specify file to save processed emails to"}, Messages(AddressOf form.cmdStart.PerformClick))
     End Sub
 
+    <Fact>
+    Public Sub StartShowsAFailedRunAndNoCount()
+        AddFile(NewFile("alice@a.lan"))
+        Dim target As String = Path.Combine(NewFile(), "all.txt")
+        form.txtTargetFile.Text = target
+        ' The copy into the missing folder fails, and the sort of the missing target would too.
+        Dim shown As String() = Messages(AddressOf form.cmdStart.PerformClick)
+        Assert.Single(shown)
+        Assert.Contains(target, shown(0))
+        Assert.Equal("", form.txtEmails.Text)
+    End Sub
+
 End Class

@@ -115,7 +115,7 @@ Public Class ToolsJobTests
     End Sub
 
     <Fact>
-    Public Sub ASortErrorIsShownAndProcessCanRunAgain()
+    Public Sub AProcessingErrorIsShownAndProcessCanRunAgain()
         Dim shown As String() = Nothing, enabled As Boolean
         InTools(Sub(tools)
                     DialogJobTests.Choose(tools.OpenFileDialog1, a, Sub() ViewerJobTests.Press(tools, tools.tbAddFile))
@@ -123,7 +123,7 @@ Public Class ToolsJobTests
                     shown = Process(tools)
                     enabled = tools.tbProcess.Enabled
                 End Sub)
-        ' The copy to the missing folder fails silently; the sort then cannot read its input.
+        ' The copy to the missing folder fails: its error is shown, and no sort runs on a stale target.
         Assert.Single(shown)
         Assert.Contains(target, shown(0))
         Assert.True(enabled)

@@ -77,7 +77,7 @@ ErrorHandler:
 
     Private Sub cmdStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStart.Click
 
-        On Error Resume Next
+        On Error GoTo ErrorHandler
 
         If lvEmailAddressFiles.Items.Count = 0 Then
             MsgBox("Please add address file", MsgBoxStyle.Information)
@@ -90,7 +90,7 @@ ErrorHandler:
         End If
 
         ' The merge must finish first because every profile reads and rewrites the target file.
-        Call MergeFiles()
+        If Not MergeFiles() Then Exit Sub
 
         ' Only "sort without removing duplicates" takes this branch. Every other combination of
         ' the two boxes, including both unchecked, sorts and removes duplicates.
@@ -108,6 +108,9 @@ ErrorHandler:
         txtEmails.Text = CStr(SharedProcedures.GetRecordCount(txtTargetFile.Text))
         MsgBox("Finished Processing Emails!", MsgBoxStyle.Exclamation)
         ProgressBar1.Value = 0
+        Exit Sub
+ErrorHandler:
+        MsgBox(Err.Description, MsgBoxStyle.Information)
 
     End Sub
 
@@ -181,7 +184,9 @@ ErrorHandler:
         Next iCount
     End Sub
 
-    Private Sub MergeFiles()
+    ''' <summary>Returns False once it has shown why the merge failed; a failed single-file copy
+    ''' throws to the caller.</summary>
+    Private Function MergeFiles() As Boolean
 
         Dim iCount As Short
         Dim reader As StreamReader
@@ -194,7 +199,7 @@ ErrorHandler:
         ' with the writer's line ending.
         If lvEmailAddressFiles.Items.Count = 1 Then
             FileCopy(lvEmailAddressFiles.Items.Item(0).Text, txtTargetFile.Text)
-            Exit Sub
+            Return True
         End If
         Try
 
@@ -215,13 +220,17 @@ ErrorHandler:
             Next iCount
 
             writer.Close()
+            Return True
 
         Catch e
 
+            If reader IsNot Nothing Then reader.Close()
+            If writer IsNot Nothing Then writer.Close()
             MsgBox(e.ToString, MsgBoxStyle.OkOnly)
+            Return False
         End Try
 
-    End Sub
+    End Function
 
     Private Sub cmdBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
 

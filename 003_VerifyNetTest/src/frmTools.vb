@@ -56,7 +56,9 @@ L0:
         MsgBox(Err.Description, MsgBoxStyle.Information)
     End Sub
 
-    Private Sub MergeFiles()
+    ''' <summary>Returns False once it has shown why the merge failed; a failed single-file copy
+    ''' throws to the caller.</summary>
+    Private Function MergeFiles() As Boolean
         Dim s As String
         Dim sw As System.IO.StreamWriter
         Dim sr As System.IO.StreamReader
@@ -65,7 +67,7 @@ L0:
             ' With a single file, a plain copy to the target is enough; there is nothing to
             ' concatenate.
             FileCopy(lvEmailAddressFiles.Items(0).Text, txtTargetFile.Text)
-            Exit Sub
+            Return True
         End If
 
         Try
@@ -87,11 +89,15 @@ L0:
 
 
             sw.Close()
+            Return True
         Catch ex As Exception
+            If sr IsNot Nothing Then sr.Close()
+            If sw IsNot Nothing Then sw.Close()
             MsgBox(ex.ToString)
+            Return False
         End Try
 
-    End Sub
+    End Function
     'open full file path in tooltip
     Private Sub lvEmailAddressFiles_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvEmailAddressFiles.SelectedIndexChanged
         On Error Resume Next
@@ -193,7 +199,7 @@ L0:
     End Sub
 
     Private Sub ProcessFile()
-        On Error Resume Next
+        On Error GoTo L0
         If lvEmailAddressFiles.Items.Count = 0 Then
             MsgBox("Please add address file", MsgBoxStyle.Information)
             Exit Sub
@@ -207,9 +213,9 @@ L0:
         sbProgressBar.Visibility = DevExpress.XtraBars.BarItemVisibility.Always
         ' The merge has to finish first, because the sort profiles read and rewrite the target
         ' file in place.
-        MergeFiles()
-        ' Stays disabled until the Finished or ErrorOccurred handler turns it back on, so a second
-        ' run cannot start while the sort is working on the target.
+        If Not MergeFiles() Then Exit Sub
+        ' Stays disabled until the Finished or ErrorOccurred handler, or the error handler below,
+        ' turns it back on, so a second run cannot start while the sort is working on the target.
         tbProcess.Enabled = False
 
         ' Only "sort without removing duplicates" uses the sort-only profile. Every other
@@ -225,6 +231,10 @@ L0:
         LoadProfileSortAscRemoveDups(txtTargetFile.Text)
         oSortSolutionNET.Sort()
 
+        Exit Sub
+L0:
+        tbProcess.Enabled = True
+        MsgBox(Err.Description, MsgBoxStyle.Critical, "Processing Error")
     End Sub
 
 
