@@ -130,6 +130,8 @@ ErrorHandler:
 
         OpenFileDialog1.Title = "Select email address file"
         OpenFileDialog1.Filter = "Extracted Email Files|*.txt"
+        ' Cleared so that cancelling the dialog returns an empty name and no file is added.
+        OpenFileDialog1.FileName = ""
         OpenFileDialog1.ShowDialog()
 
         sFileName = OpenFileDialog1.FileName
@@ -257,7 +259,7 @@ ErrorHandler:
 
         On Error Resume Next
 
-        For iCount = 0 To lvEmailAddressFiles.Items.Count
+        For iCount = 0 To lvEmailAddressFiles.Items.Count - 1
 
             ' When several rows are selected, the tooltip ends up showing the last one.
             If lvEmailAddressFiles.Items.Item(iCount).Selected = True Then

@@ -101,7 +101,7 @@ L0:
     'open full file path in tooltip
     Private Sub lvEmailAddressFiles_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvEmailAddressFiles.SelectedIndexChanged
         On Error Resume Next
-        For i As Int16 = 0 To lvEmailAddressFiles.Items.Count
+        For i As Int16 = 0 To lvEmailAddressFiles.Items.Count - 1
             If lvEmailAddressFiles.Items(i).Selected = True Then
                 ToolTip1.SetToolTip(lvEmailAddressFiles, lvEmailAddressFiles.Items(i).Text)
             End If
@@ -130,6 +130,9 @@ L0:
         OpenFileDialog1.Title = "Select email address file"
 
         OpenFileDialog1.Filter = "Extracted Email Files|*.txt"
+
+        ' Cleared so that cancelling the dialog returns an empty name and no file is added.
+        OpenFileDialog1.FileName = ""
 
         OpenFileDialog1.ShowDialog()
 
