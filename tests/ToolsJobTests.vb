@@ -115,7 +115,7 @@ Public Class ToolsJobTests
     End Sub
 
     <Fact>
-    Public Sub ASortErrorIsShownAndProcessCanRunAgain()
+    Public Sub AProcessingErrorIsShownAndProcessCanRunAgain()
         Dim shown As String() = Nothing, enabled As Boolean
         InTools(Sub(tools)
                     DialogJobTests.Choose(tools.OpenFileDialog1, a, Sub() ViewerJobTests.Press(tools, tools.tbAddFile))
@@ -123,10 +123,23 @@ Public Class ToolsJobTests
                     shown = Process(tools)
                     enabled = tools.tbProcess.Enabled
                 End Sub)
-        ' The copy to the missing folder fails silently; the sort then cannot read its input.
+        ' The copy to the missing folder fails: its error is shown, and no sort runs on a stale target.
         Assert.Single(shown)
         Assert.Contains(target, shown(0))
         Assert.True(enabled)
+    End Sub
+
+    <Fact>
+    Public Sub TheWindowFadesOutOnItsOwnThread()
+        Dim ui As Integer, ticks As New Collections.Concurrent.ConcurrentQueue(Of Integer)
+        InTools(Sub(tools)
+                    ui = Threading.Thread.CurrentThread.ManagedThreadId
+                    Dim fade As Timers.Timer = CType(GetType(frmTools).GetField("_Timer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(tools), Timers.Timer)
+                    AddHandler fade.Elapsed, Sub() ticks.Enqueue(Threading.Thread.CurrentThread.ManagedThreadId)
+                End Sub)
+        ' Each tick of the fade, seen by a handler beside the window's own, comes on the window's thread.
+        Assert.NotEmpty(ticks)
+        Assert.All(ticks, Sub(t) Assert.Equal(ui, t))
     End Sub
 
 End Class

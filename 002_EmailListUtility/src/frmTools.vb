@@ -77,7 +77,7 @@ ErrorHandler:
 
     Private Sub cmdStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStart.Click
 
-        On Error Resume Next
+        On Error GoTo ErrorHandler
 
         If lvEmailAddressFiles.Items.Count = 0 Then
             MsgBox("Please add address file", MsgBoxStyle.Information)
@@ -90,7 +90,7 @@ ErrorHandler:
         End If
 
         ' The merge must finish first because every profile reads and rewrites the target file.
-        Call MergeFiles()
+        If Not MergeFiles() Then Exit Sub
 
         ' Only "sort without removing duplicates" takes this branch. Every other combination of
         ' the two boxes, including both unchecked, sorts and removes duplicates.
@@ -108,6 +108,9 @@ ErrorHandler:
         txtEmails.Text = CStr(SharedProcedures.GetRecordCount(txtTargetFile.Text))
         MsgBox("Finished Processing Emails!", MsgBoxStyle.Exclamation)
         ProgressBar1.Value = 0
+        Exit Sub
+ErrorHandler:
+        MsgBox(Err.Description, MsgBoxStyle.Information)
 
     End Sub
 
@@ -127,6 +130,8 @@ ErrorHandler:
 
         OpenFileDialog1.Title = "Select email address file"
         OpenFileDialog1.Filter = "Extracted Email Files|*.txt"
+        ' Cleared so that cancelling the dialog returns an empty name and no file is added.
+        OpenFileDialog1.FileName = ""
         OpenFileDialog1.ShowDialog()
 
         sFileName = OpenFileDialog1.FileName
@@ -181,7 +186,9 @@ ErrorHandler:
         Next iCount
     End Sub
 
-    Private Sub MergeFiles()
+    ''' <summary>Returns False once it has shown why the merge failed; a failed single-file copy
+    ''' throws to the caller.</summary>
+    Private Function MergeFiles() As Boolean
 
         Dim iCount As Short
         Dim reader As StreamReader
@@ -194,7 +201,7 @@ ErrorHandler:
         ' with the writer's line ending.
         If lvEmailAddressFiles.Items.Count = 1 Then
             FileCopy(lvEmailAddressFiles.Items.Item(0).Text, txtTargetFile.Text)
-            Exit Sub
+            Return True
         End If
         Try
 
@@ -215,13 +222,17 @@ ErrorHandler:
             Next iCount
 
             writer.Close()
+            Return True
 
         Catch e
 
+            If reader IsNot Nothing Then reader.Close()
+            If writer IsNot Nothing Then writer.Close()
             MsgBox(e.ToString, MsgBoxStyle.OkOnly)
+            Return False
         End Try
 
-    End Sub
+    End Function
 
     Private Sub cmdBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBrowse.Click
 
@@ -248,7 +259,7 @@ ErrorHandler:
 
         On Error Resume Next
 
-        For iCount = 0 To lvEmailAddressFiles.Items.Count
+        For iCount = 0 To lvEmailAddressFiles.Items.Count - 1
 
             ' When several rows are selected, the tooltip ends up showing the last one.
             If lvEmailAddressFiles.Items.Item(iCount).Selected = True Then

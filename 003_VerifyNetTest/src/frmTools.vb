@@ -56,7 +56,9 @@ L0:
         MsgBox(Err.Description, MsgBoxStyle.Information)
     End Sub
 
-    Private Sub MergeFiles()
+    ''' <summary>Returns False once it has shown why the merge failed; a failed single-file copy
+    ''' throws to the caller.</summary>
+    Private Function MergeFiles() As Boolean
         Dim s As String
         Dim sw As System.IO.StreamWriter
         Dim sr As System.IO.StreamReader
@@ -65,7 +67,7 @@ L0:
             ' With a single file, a plain copy to the target is enough; there is nothing to
             ' concatenate.
             FileCopy(lvEmailAddressFiles.Items(0).Text, txtTargetFile.Text)
-            Exit Sub
+            Return True
         End If
 
         Try
@@ -87,15 +89,19 @@ L0:
 
 
             sw.Close()
+            Return True
         Catch ex As Exception
+            If sr IsNot Nothing Then sr.Close()
+            If sw IsNot Nothing Then sw.Close()
             MsgBox(ex.ToString)
+            Return False
         End Try
 
-    End Sub
+    End Function
     'open full file path in tooltip
     Private Sub lvEmailAddressFiles_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvEmailAddressFiles.SelectedIndexChanged
         On Error Resume Next
-        For i As Int16 = 0 To lvEmailAddressFiles.Items.Count
+        For i As Int16 = 0 To lvEmailAddressFiles.Items.Count - 1
             If lvEmailAddressFiles.Items(i).Selected = True Then
                 ToolTip1.SetToolTip(lvEmailAddressFiles, lvEmailAddressFiles.Items(i).Text)
             End If
@@ -112,6 +118,7 @@ L0:
         If blnClose = False Then
             e.Cancel = True
             Timer.Interval = 60
+            Timer.SynchronizingObject = Me
             Timer.Enabled = True
         End If
     End Sub
@@ -123,6 +130,9 @@ L0:
         OpenFileDialog1.Title = "Select email address file"
 
         OpenFileDialog1.Filter = "Extracted Email Files|*.txt"
+
+        ' Cleared so that cancelling the dialog returns an empty name and no file is added.
+        OpenFileDialog1.FileName = ""
 
         OpenFileDialog1.ShowDialog()
 
@@ -192,7 +202,7 @@ L0:
     End Sub
 
     Private Sub ProcessFile()
-        On Error Resume Next
+        On Error GoTo L0
         If lvEmailAddressFiles.Items.Count = 0 Then
             MsgBox("Please add address file", MsgBoxStyle.Information)
             Exit Sub
@@ -206,9 +216,9 @@ L0:
         sbProgressBar.Visibility = DevExpress.XtraBars.BarItemVisibility.Always
         ' The merge has to finish first, because the sort profiles read and rewrite the target
         ' file in place.
-        MergeFiles()
-        ' Stays disabled until the Finished or ErrorOccurred handler turns it back on, so a second
-        ' run cannot start while the sort is working on the target.
+        If Not MergeFiles() Then Exit Sub
+        ' Stays disabled until the Finished or ErrorOccurred handler, or the error handler below,
+        ' turns it back on, so a second run cannot start while the sort is working on the target.
         tbProcess.Enabled = False
 
         ' Only "sort without removing duplicates" uses the sort-only profile. Every other
@@ -224,6 +234,10 @@ L0:
         LoadProfileSortAscRemoveDups(txtTargetFile.Text)
         oSortSolutionNET.Sort()
 
+        Exit Sub
+L0:
+        tbProcess.Enabled = True
+        MsgBox(Err.Description, MsgBoxStyle.Critical, "Processing Error")
     End Sub
 
 
