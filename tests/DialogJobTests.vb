@@ -180,6 +180,24 @@ Public Class DialogJobTests
     End Sub
 
     <Fact>
+    Public Sub EachDialogFadesOutOnItsWindowsThread()
+        Dim threads As New Concurrent.ConcurrentQueue(Of Integer)
+        Using main As New frmMain
+            For Each dlg As Form In New Form() {New frmCheckOne, New frmWhois, New frmSettings, New frmTips, New frmExcludeLists, New frmImport With {.frm = main}, New frmRegReminder}
+                Dim fade As Timers.Timer = CType(dlg.GetType().GetField("_Timer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg), Timers.Timer)
+                AddHandler fade.Elapsed, Sub() threads.Enqueue(Threading.Thread.CurrentThread.ManagedThreadId)
+                dlg.Show()
+                dlg.Close()
+                VerifyJobTests.Wait(Function() dlg.IsDisposed)
+                Assert.True(dlg.IsDisposed)
+            Next
+        End Using
+        ' The fade's ticks change and close the window: they run on the thread that made it.
+        Assert.NotEmpty(threads)
+        Assert.Equal({Threading.Thread.CurrentThread.ManagedThreadId}, threads.Distinct())
+    End Sub
+
+    <Fact>
     Public Sub WhoisLooksUpADomainAndSavesAndPrintsTheAnswer()
         Dim token As String = CStr(Now.Ticks)
         Dim saved As String = Path.Combine(dir, "whois.txt")

@@ -76,6 +76,7 @@ Public Class frmCheckOne
         If Not blnClose Then
             e.Cancel = True
             Timer.Interval = 60
+            Timer.SynchronizingObject = Me
             Timer.Enabled = True
         End If
     End Sub

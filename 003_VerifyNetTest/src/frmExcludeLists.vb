@@ -127,6 +127,7 @@ Public Class frmExcludeLists
         If blnClose = False Then
             e.Cancel = True
             Timer.Interval = 60
+            Timer.SynchronizingObject = Me
             Timer.Enabled = True
         End If
     End Sub

@@ -31,6 +31,7 @@ Public Class frmImport
         If Not blnClose Then
             e.Cancel = True
             Timer.Interval = 60
+            Timer.SynchronizingObject = Me
             Timer.Enabled = True
         End If
     End Sub

@@ -38,6 +38,7 @@ Public Class frmRegReminder
 
             e.Cancel = True
             Timer.Interval = 50
+            Timer.SynchronizingObject = Me
             Timer.Enabled = True
             Exit Sub
         End If

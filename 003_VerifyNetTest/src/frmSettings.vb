@@ -283,6 +283,7 @@ Public Class frmSettings
         If blnClose = False Then
             e.Cancel = True
             Me.Timer.Interval = 60
+            Me.Timer.SynchronizingObject = Me
             Me.Timer.Enabled = True
         End If
     End Sub

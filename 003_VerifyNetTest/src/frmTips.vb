@@ -29,6 +29,7 @@ Public Class frmTips
         If Not blnClose Then
             e.Cancel = True
             Timer.Interval = 60
+            Timer.SynchronizingObject = Me
             Timer.Enabled = True
         End If
     End Sub

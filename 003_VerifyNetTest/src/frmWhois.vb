@@ -65,6 +65,7 @@ Public Class frmWhois
             ' At 60 ms per tick and 0.1 opacity per tick, the fade takes about ten ticks, roughly
             ' 0.6 seconds.
             Timer.Interval = 60
+            Timer.SynchronizingObject = Me
             Timer.Enabled = True
         End If
 
