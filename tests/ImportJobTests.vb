@@ -110,6 +110,21 @@ Public Class ImportJobTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ThePlainTextPreviewShowsTheFirstTenAddresses()
+        Dim preview As String() = Nothing
+        Using frm As New frmMain
+            frm.Show()
+            Import(frm, Enumerable.Range(1, 12).Select(Function(i) "to user" & i & "@verify.lan").ToArray(),
+                   Sub(dlg)
+                       dlg.lstFileType.SelectedIndex = 2
+                       preview = dlg.lvEmails.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
+                   End Sub)
+            Assert.Equal(12, frm.VerifyList.Count)
+        End Using
+        Assert.Equal(Enumerable.Range(1, 10).Select(Function(i) "user" & i & "@verify.lan"), preview)
+    End Sub
+
     <Theory>
     <InlineData(";", True, 1, False)>
     <InlineData("|", False, 2, True)>

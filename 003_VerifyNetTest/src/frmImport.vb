@@ -272,7 +272,7 @@ Public Class frmImport
                             lvwItem2.Text = arrRecords(y)
                             lvEmails.Items.Add(lvwItem2)
                             If lvEmails.Items.Count >= 10 Then
-                                Exit For
+                                Exit Sub
                             End If
                         End If
                     Next y
