@@ -221,7 +221,7 @@ Public Class frmImport
 
                 For x = 0 To arrItems.Length - 1
                     If chk1stRowHasNames.Checked Then
-                        lvEmails.Columns.Add(arrItems(x), recColWidth, HorizontalAlignment.Left)
+                        lvEmails.Columns.Add(arrItems(x), recColWidth, HorizontalAlignment.Left).Name = arrItems(x)
                     Else
                         lvEmails.Columns.Add("Column " & x + 1, recColWidth, HorizontalAlignment.Left)
                     End If
@@ -231,8 +231,9 @@ Public Class frmImport
                 For x = 0 To 9
                     Dim lvwItem As New System.Windows.Forms.ListViewItem()
                     ' When the first row holds field names it becomes the headers and is skipped
-                    ' here, so at most nine data rows are shown.
+                    ' here, so at most nine data rows are shown, and none when it is the only row.
                     If chk1stRowHasNames.Checked And x = 0 Then
+                        If frm.VerifyList.Count = 1 Then Exit Sub
                         Continue For
                     End If
 
@@ -320,7 +321,7 @@ Public Class frmImport
         On Error Resume Next
         Dim x As Integer
         For x = 0 To lvEmails.Columns.Count - 1
-            lvEmails.Columns.Item(x).Text = "Column " & x + 1
+            lvEmails.Columns.Item(x).Text = If(chk1stRowHasNames.Checked, lvEmails.Columns.Item(x).Name, "Column " & x + 1)
         Next
         lvEmails.Columns.Item(lstColumns.SelectedIndex).Text = "Email Address"
     End Sub
