@@ -222,6 +222,20 @@ Public Class ImportJobTests
     End Sub
 
     <Fact>
+    Public Sub ExcludeListsSayWhenTheWordFileCannotBeWritten()
+        ' Another program holds the file.
+        Using frm As New frmMain, held As New FileStream(Lists(0), FileMode.Create, FileAccess.Write, FileShare.None)
+            frm.Show()
+            typed.Enqueue("bob")
+            Click(frm, frm.tbExclude, Sub(dlg)
+                                          CType(dlg, frmExcludeLists).cmdSave.PerformClick()
+                                          CType(dlg, frmExcludeLists).SimpleButton1.PerformClick()
+                                      End Sub)
+        End Using
+        Assert.Contains("rwords.txt", Assert.Single(shown))
+    End Sub
+
+    <Fact>
     Public Sub ImportDropsAddressesOfTheExcludeListsWhoseSwitchIsOn()
         Dim lines As String() = {"alice@verify.lan", "bob@verify.lan", "Bob@verify.lan", "carol@OTHER.com"}
         ' The domain list alone, without a word list.

@@ -57,8 +57,8 @@ Public Class frmExcludeLists
 #Region " Save Word "
         Try
             Dim sw As StreamWriter
-            ' False overwrites the whole file with the current list. Any error is swallowed, so
-            ' the file may stay unwritten while the list still shows the change.
+            ' False overwrites the whole file with the current list. An error is shown: the file
+            ' then stays unwritten while the list still shows the change.
             sw = New StreamWriter(Application.StartupPath + "\rwords.txt", False)
             Dim i As Short
             For i = 0 To lvWordExcludeList.Items.Count - 1
@@ -66,7 +66,7 @@ Public Class frmExcludeLists
             Next
             sw.Close()
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
 #End Region
     End Sub
@@ -164,7 +164,7 @@ Public Class frmExcludeLists
             Next
             sw.Close()
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
 #End Region
     End Sub
