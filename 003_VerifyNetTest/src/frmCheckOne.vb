@@ -61,7 +61,7 @@ Public Class frmCheckOne
         Dim oprint As New TextPrint(txtLog.Text)
         oprint.Font = New System.Drawing.Font("Tahoma", 9)
         oprint.Print()
-
+        If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Critical)
 
     End Sub
 
@@ -146,9 +146,9 @@ Public Class frmCheckOne
 
             Dim strFile As String = SaveFileDialog1.FileName
             ' False overwrites an existing file rather than appending to it.
-            Dim oOut As New IO.StreamWriter(strFile, False)
-            oOut.Write(txtLog.Text)
-            oOut.Close()
+            Using oOut As New IO.StreamWriter(strFile, False)
+                oOut.Write(txtLog.Text)
+            End Using
         Catch
             MsgBox(Err.Description)
 

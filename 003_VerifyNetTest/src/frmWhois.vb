@@ -52,6 +52,7 @@ Public Class frmWhois
         pr = New TextPrint(RichTextBox1.Text)
         pr.Font = New Font("Tahoma", 9)
         pr.Print()
+        If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
 
     Private Sub frmWhois_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -101,7 +102,7 @@ Public Class frmWhois
             ' PlainText writes the text without RTF formatting codes.
             RichTextBox1.SaveFile(strFilename, RichTextBoxStreamType.PlainText)
         Catch
-            MsgBox(Err.ToString())
+            MsgBox(Err.Description)
         End Try
     End Sub
 
