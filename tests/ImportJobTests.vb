@@ -110,6 +110,21 @@ Public Class ImportJobTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ThePlainTextPreviewShowsTheFirstTenAddresses()
+        Dim preview As String() = Nothing
+        Using frm As New frmMain
+            frm.Show()
+            Import(frm, Enumerable.Range(1, 12).Select(Function(i) "to user" & i & "@verify.lan").ToArray(),
+                   Sub(dlg)
+                       dlg.lstFileType.SelectedIndex = 2
+                       preview = dlg.lvEmails.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
+                   End Sub)
+            Assert.Equal(12, frm.VerifyList.Count)
+        End Using
+        Assert.Equal(Enumerable.Range(1, 10).Select(Function(i) "user" & i & "@verify.lan"), preview)
+    End Sub
+
     <Theory>
     <InlineData(";", True, 1, False)>
     <InlineData("|", False, 2, True)>
@@ -204,6 +219,20 @@ Public Class ImportJobTests
             Assert.Empty(File.ReadAllLines(Lists(0)))
             Assert.Empty(File.ReadAllLines(Lists(1)))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExcludeListsSayWhenTheWordFileCannotBeWritten()
+        ' Another program holds the file.
+        Using frm As New frmMain, held As New FileStream(Lists(0), FileMode.Create, FileAccess.Write, FileShare.None)
+            frm.Show()
+            typed.Enqueue("bob")
+            Click(frm, frm.tbExclude, Sub(dlg)
+                                          CType(dlg, frmExcludeLists).cmdSave.PerformClick()
+                                          CType(dlg, frmExcludeLists).SimpleButton1.PerformClick()
+                                      End Sub)
+        End Using
+        Assert.Contains("rwords.txt", Assert.Single(shown))
     End Sub
 
     <Fact>
