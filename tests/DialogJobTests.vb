@@ -183,7 +183,7 @@ Public Class DialogJobTests
     Public Sub EachDialogFadesOutOnItsWindowsThread()
         Dim threads As New Concurrent.ConcurrentQueue(Of Integer)
         Using main As New frmMain
-            For Each dlg As Form In New Form() {New frmCheckOne, New frmWhois, New frmSettings, New frmTips, New frmExcludeLists, New frmImport With {.frm = main}, New frmRegReminder}
+            For Each dlg As Form In New Form() {New frmCheckOne, New frmWhois, New frmSettings, New frmTips, New frmExcludeLists, New frmImport With {.frm = main}, New frmRegReminder, New frmTools}
                 Dim fade As Timers.Timer = CType(dlg.GetType().GetField("_Timer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg), Timers.Timer)
                 AddHandler fade.Elapsed, Sub() threads.Enqueue(Threading.Thread.CurrentThread.ManagedThreadId)
                 dlg.Show()

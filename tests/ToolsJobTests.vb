@@ -129,17 +129,4 @@ Public Class ToolsJobTests
         Assert.True(enabled)
     End Sub
 
-    <Fact>
-    Public Sub TheWindowFadesOutOnItsOwnThread()
-        Dim ui As Integer, ticks As New Collections.Concurrent.ConcurrentQueue(Of Integer)
-        InTools(Sub(tools)
-                    ui = Threading.Thread.CurrentThread.ManagedThreadId
-                    Dim fade As Timers.Timer = CType(GetType(frmTools).GetField("_Timer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(tools), Timers.Timer)
-                    AddHandler fade.Elapsed, Sub() ticks.Enqueue(Threading.Thread.CurrentThread.ManagedThreadId)
-                End Sub)
-        ' Each tick of the fade, seen by a handler beside the window's own, comes on the window's thread.
-        Assert.NotEmpty(ticks)
-        Assert.All(ticks, Sub(t) Assert.Equal(ui, t))
-    End Sub
-
 End Class
