@@ -23,7 +23,7 @@ Public Class frmTools
 
         On Error Resume Next
         Opacity = Opacity - 0.1
-        If Opacity = 0 Then
+        If Opacity < 0.05 Then
             blnClose = True
             Close()
         End If

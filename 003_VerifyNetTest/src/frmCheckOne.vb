@@ -13,7 +13,7 @@ Public Class frmCheckOne
     Private Sub Timer_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles Timer.Elapsed
         On Error Resume Next
         Me.Opacity = Me.Opacity - 0.1
-        If Me.Opacity = 0 Then
+        If Me.Opacity < 0.05 Then
             ' Set before Close so that FormClosing lets this close through instead of starting the
             ' fade again.
             blnClose = True

@@ -16,7 +16,7 @@ Public Class frmExcludeLists
     Private Sub Timer_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles Timer.Elapsed
         On Error Resume Next
         Me.Opacity = Me.Opacity - 0.1
-        If Me.Opacity = 0 Then
+        If Me.Opacity < 0.05 Then
             blnClose = True
             Timer.Enabled = False
             Me.Close()

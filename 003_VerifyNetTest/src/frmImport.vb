@@ -13,7 +13,7 @@ Public Class frmImport
         ' Each 60 ms tick lowers opacity by 0.1, so the fade takes ten ticks, about 600 ms, before
         ' the form closes.
         Me.Opacity = Me.Opacity - 0.1
-        If Me.Opacity = 0 Then
+        If Me.Opacity < 0.05 Then
             ' This must be set before Me.Close(), or FormClosing would cancel the close again and
             ' restart the timer.
             blnClose = True

@@ -14,7 +14,7 @@ Public Class frmRegReminder
         On Error Resume Next
         Me.Opacity = Me.Opacity - 0.1
 
-        If Me.Opacity = 0 Then
+        If Me.Opacity < 0.05 Then
             ' Set before Close so the Closing handler lets this close through.
             blnClose = True
             Timer.Enabled = False

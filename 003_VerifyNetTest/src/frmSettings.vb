@@ -28,7 +28,7 @@ Public Class frmSettings
         ' The form starts at full opacity, so at 0.1 per tick and a 60 ms interval the fade takes
         ' about ten ticks, roughly 600 ms.
         Me.Opacity = Me.Opacity - 0.1
-        If Me.Opacity = 0 Then
+        If Me.Opacity < 0.05 Then
             ' This must be set before Close, or the Closing handler would cancel the close again
             ' and restart the timer.
             blnClose = True

@@ -12,7 +12,7 @@ Public Class frmTips
         ' Each 60 ms tick lowers opacity by 0.1, so a fully opaque form fades in about ten ticks,
         ' roughly 600 ms.
         Me.Opacity = Me.Opacity - 0.1
-        If Me.Opacity = 0 Then
+        If Me.Opacity < 0.05 Then
             ' Set this before calling Close, so FormClosing lets the close through instead of
             ' restarting the fade.
             blnClose = True

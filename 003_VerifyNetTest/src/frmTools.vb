@@ -13,7 +13,7 @@ Public Class frmTools
         ' 0 takes about ten ticks, roughly 600 ms.
         Me.Opacity = Me.Opacity - 0.1
 
-        If Me.Opacity = 0 Then blnClose = True : Timer.Enabled = False : Me.Close()
+        If Me.Opacity < 0.05 Then blnClose = True : Timer.Enabled = False : Me.Close()
     End Sub
     Private Sub LoadProfileSortAsc(ByVal sSourcefile As String)
         On Error GoTo L0

@@ -12,7 +12,7 @@ Public Class frmWhois
         Me.Opacity = Me.Opacity - 0.1
 
         ' Reaching zero opacity marks the fade as done, so FormClosing stops cancelling.
-        If Me.Opacity = 0 Then
+        If Me.Opacity < 0.05 Then
             blnClose = True
             Timer.Enabled = False
             Me.Close()
