@@ -599,9 +599,7 @@ Partial Public Class frmMain
             Else
                 ResultHead = "IN-VALID"
             End If
-            ' Comments (the server's reply) with a comma or a quote are quoted, their quotes
-            ' doubled, so they stay in their column.
-            actrec = VerifyList(i).EmailAddress & "," & ResultHead & "," & If(VerifyList(i).Comments Like "*[,""]*", """" & Replace(VerifyList(i).Comments, """", """""") & """", VerifyList(i).Comments) & "," & VerifyList(i).MxServer & "," & VerifyList(i).TimeFinished
+            actrec = VerifyList(i).EmailAddress & "," & ResultHead & "," & CsvField(VerifyList(i).Comments) & "," & VerifyList(i).MxServer & "," & VerifyList(i).TimeFinished
             ' Only records marked Finished are written, and never the header row of field names.
             ' Others are formatted and then dropped.
             If VerifyList(i).Finished = True And Not (i = 0 And FirstRowContainsFeildNames) Then

@@ -165,9 +165,7 @@ Partial Public Class frmMain
             Else
                 Status = "IN-VALID"
             End If
-            ' The comments hold the server's reply: one with a comma or a quote is quoted, its
-            ' quotes doubled, so it stays one column when the file is read back.
-            CurrentLine = VerifyList(L).EmailAddress & "," & Status & "," & If(VerifyList(L).Comments Like "*[,""]*", """" & Replace(VerifyList(L).Comments, """", """""") & """", VerifyList(L).Comments) & "," & VerifyList(L).MxServer & "," & VerifyList(L).TimeFinished
+            CurrentLine = VerifyList(L).EmailAddress & "," & Status & "," & CsvField(VerifyList(L).Comments) & "," & VerifyList(L).MxServer & "," & VerifyList(L).TimeFinished
             ' Unfinished records are skipped, so the file can hold fewer rows than VerifyList.
             ' The header row of field names is marked Finished but is no address.
             If VerifyList(L).Finished = True And Not (L = 0 And FirstRowContainsFeildNames) Then            'Only write Addresses that have been verified
@@ -176,6 +174,15 @@ Partial Public Class frmMain
         Next
         Sw.Close()
     End Sub
+
+    ''' <summary>
+    ''' The comments hold the server's reply: one with a comma or a quote is quoted, its quotes
+    ''' doubled, so it stays one column when the file is read back.
+    ''' </summary>
+    Private Function CsvField(ByVal Text As String) As String
+        If Text Like "*[,""]*" Then Return """" & Replace(Text, """", """""") & """"
+        Return Text
+    End Function
 
     Private Sub mnuExclusions_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs)
         Dim ExcludeListsDialog As New frmExcludeLists
