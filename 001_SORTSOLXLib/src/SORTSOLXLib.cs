@@ -86,9 +86,9 @@ namespace SORTSOLXLib {
         private void Init() {
             global::System.Runtime.InteropServices.ComTypes.IConnectionPoint tmpConnectionPoint = null;
             System.Guid tmpIID;
-            tmpIID = new System.Guid(new byte[] { 0x78, 0x71, 0x3F, 0xF4, 0xB4, 0x5D, 0xD1, 0x11, 0xA5, 0x49, 0x0, 0x20, 0xAF, 0x49, 0x84, 0x97 });
+            tmpIID = typeof(SORTSOLXLib._DSortSolEvents).GUID;
             m_ConnectionPointContainer.FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-            m_ConnectionPoint = ((global::System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tmpConnectionPoint));
+            m_ConnectionPoint = tmpConnectionPoint;
             m_aEventSinkHelpers = new global::System.Collections.ArrayList();
         }
 
@@ -130,7 +130,7 @@ namespace SORTSOLXLib {
                             // first match is removed, so a handler added twice needs two removals.
                             // A handler that was never added leaves everything unchanged.
                             if (((tmpSinkHelper.m_SortPercentageDelegate != null)
-                                        && (tmpSinkHelper.m_SortPercentageDelegate.Equals(handler) == true))) {
+                                        && (tmpSinkHelper.m_SortPercentageDelegate.Equals(handler)))) {
                                 m_aEventSinkHelpers.RemoveAt(index);
                                 // Unadvise needs the cookie that Advise returned for this sink. It
                                 // must run while m_ConnectionPoint is still held, which is why it
@@ -188,7 +188,7 @@ namespace SORTSOLXLib {
                         do {
                             SORTSOLXLib._DSortSolEvents_SinkHelper tmpSinkHelper = ((SORTSOLXLib._DSortSolEvents_SinkHelper)(m_aEventSinkHelpers[index]));
                             if (((tmpSinkHelper.m_MergePercentageDelegate != null)
-                                        && (tmpSinkHelper.m_MergePercentageDelegate.Equals(handler) == true))) {
+                                        && (tmpSinkHelper.m_MergePercentageDelegate.Equals(handler)))) {
                                 m_aEventSinkHelpers.RemoveAt(index);
                                 m_ConnectionPoint.Unadvise(tmpSinkHelper.m_dwCookie);
                                 if ((helperCount <= 1)) {
@@ -237,7 +237,7 @@ namespace SORTSOLXLib {
                         do {
                             SORTSOLXLib._DSortSolEvents_SinkHelper tmpSinkHelper = ((SORTSOLXLib._DSortSolEvents_SinkHelper)(m_aEventSinkHelpers[index]));
                             if (((tmpSinkHelper.m_BeginSortPhaseDelegate != null)
-                                        && (tmpSinkHelper.m_BeginSortPhaseDelegate.Equals(handler) == true))) {
+                                        && (tmpSinkHelper.m_BeginSortPhaseDelegate.Equals(handler)))) {
                                 m_aEventSinkHelpers.RemoveAt(index);
                                 m_ConnectionPoint.Unadvise(tmpSinkHelper.m_dwCookie);
                                 if ((helperCount <= 1)) {
@@ -286,7 +286,7 @@ namespace SORTSOLXLib {
                         do {
                             SORTSOLXLib._DSortSolEvents_SinkHelper tmpSinkHelper = ((SORTSOLXLib._DSortSolEvents_SinkHelper)(m_aEventSinkHelpers[index]));
                             if (((tmpSinkHelper.m_FinishSortPhaseDelegate != null)
-                                        && (tmpSinkHelper.m_FinishSortPhaseDelegate.Equals(handler) == true))) {
+                                        && (tmpSinkHelper.m_FinishSortPhaseDelegate.Equals(handler)))) {
                                 m_aEventSinkHelpers.RemoveAt(index);
                                 m_ConnectionPoint.Unadvise(tmpSinkHelper.m_dwCookie);
                                 if ((helperCount <= 1)) {
@@ -335,7 +335,7 @@ namespace SORTSOLXLib {
                         do {
                             SORTSOLXLib._DSortSolEvents_SinkHelper tmpSinkHelper = ((SORTSOLXLib._DSortSolEvents_SinkHelper)(m_aEventSinkHelpers[index]));
                             if (((tmpSinkHelper.m_BeginMergePhaseDelegate != null)
-                                        && (tmpSinkHelper.m_BeginMergePhaseDelegate.Equals(handler) == true))) {
+                                        && (tmpSinkHelper.m_BeginMergePhaseDelegate.Equals(handler)))) {
                                 m_aEventSinkHelpers.RemoveAt(index);
                                 m_ConnectionPoint.Unadvise(tmpSinkHelper.m_dwCookie);
                                 if ((helperCount <= 1)) {
@@ -384,7 +384,7 @@ namespace SORTSOLXLib {
                         do {
                             SORTSOLXLib._DSortSolEvents_SinkHelper tmpSinkHelper = ((SORTSOLXLib._DSortSolEvents_SinkHelper)(m_aEventSinkHelpers[index]));
                             if (((tmpSinkHelper.m_FinishMergePhaseDelegate != null)
-                                        && (tmpSinkHelper.m_FinishMergePhaseDelegate.Equals(handler) == true))) {
+                                        && (tmpSinkHelper.m_FinishMergePhaseDelegate.Equals(handler)))) {
                                 m_aEventSinkHelpers.RemoveAt(index);
                                 m_ConnectionPoint.Unadvise(tmpSinkHelper.m_dwCookie);
                                 if ((helperCount <= 1)) {
@@ -433,7 +433,7 @@ namespace SORTSOLXLib {
                         do {
                             SORTSOLXLib._DSortSolEvents_SinkHelper tmpSinkHelper = ((SORTSOLXLib._DSortSolEvents_SinkHelper)(m_aEventSinkHelpers[index]));
                             if (((tmpSinkHelper.m_FinishedSortDelegate != null)
-                                        && (tmpSinkHelper.m_FinishedSortDelegate.Equals(handler) == true))) {
+                                        && (tmpSinkHelper.m_FinishedSortDelegate.Equals(handler)))) {
                                 m_aEventSinkHelpers.RemoveAt(index);
                                 m_ConnectionPoint.Unadvise(tmpSinkHelper.m_dwCookie);
                                 if ((helperCount <= 1)) {
