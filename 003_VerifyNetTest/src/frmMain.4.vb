@@ -506,7 +506,7 @@ Partial Public Class frmMain
         ContextMenuSaveEmails.Show(Location)
     End Sub
 
-    Private Sub tbView_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tbPrint.ItemClick
+    Private Sub tbPrint_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tbPrint.ItemClick
         On Error Resume Next
         Dim Location As Point
         Location = New Point
