@@ -23,7 +23,6 @@ Partial Public Class frmMain
     Friend WithEvents Bar1 As DevExpress.XtraBars.Bar
     Friend WithEvents BarSubItem7 As DevExpress.XtraBars.BarSubItem
     Friend WithEvents BarButtonItem31 As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents xi As DevExpress.XtraBars.BarSubItem
     Friend WithEvents BarButtonItem11 As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents BarSubItem3 As DevExpress.XtraBars.BarSubItem
     Friend WithEvents BarSubItem2 As DevExpress.XtraBars.BarSubItem
