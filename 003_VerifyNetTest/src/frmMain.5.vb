@@ -402,7 +402,6 @@ saveinvalids:
                 dpt = DnsQueryEx.QueryServers(VerifyList(index).EmailAddress)
             Catch oLookupException
             End Try
-            Dim ex As SmtpClientAsyncResult = Nothing
             Dim tcl As Integer = 0
             Dim i As Integer
 
