@@ -266,7 +266,7 @@ Public Class frmImport
                 For x = 0 To frm.VerifyList.Count - 1
                     ' Splits on single spaces with text comparison, and keeps only the pieces that
                     ' pass VM.IsEMailAddress.
-                    Dim arrRecords() As String = Split(frm.VerifyList(x).RawAddressRecord, " ", , 1)
+                    Dim arrRecords() As String = Split(frm.VerifyList(x).RawAddressRecord, " ", , CompareMethod.Text)
                     For y = 0 To arrRecords.Length - 1
                         If VM.IsEMailAddress(arrRecords(y), "") Then
                             Dim lvwItem2 As New System.Windows.Forms.ListViewItem()
