@@ -186,8 +186,8 @@ Public Class ImportJobTests
             typed.Enqueue("bob") : typed.Enqueue("BOB") : typed.Enqueue("other.com")
             Click(frm, frm.tbExclude, Sub(dlg)
                                           Dim ex As frmExcludeLists = CType(dlg, frmExcludeLists)
-                                          ex.cmdSave.PerformClick()
-                                          ex.cmdSave.PerformClick()
+                                          ex.cmdAddWord.PerformClick()
+                                          ex.cmdAddWord.PerformClick()
                                           ex.chkUseWordExcludeList.Checked = True
                                           ex.XtraTabControl1.SelectedTabPage = ex.XtraTabPage3
                                           ex.SimpleButton6.PerformClick()
@@ -206,7 +206,7 @@ Public Class ImportJobTests
                                           domains = ex.lvDomList.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
                                           wordSwitch = ex.chkUseWordExcludeList.Checked
                                           ex.lvWordExcludeList.Items(0).Selected = True
-                                          ex.cmdCancel.PerformClick()
+                                          ex.cmdRemoveWord.PerformClick()
                                           ex.XtraTabControl1.SelectedTabPage = ex.XtraTabPage3
                                           ex.lvDomList.Items(0).Selected = True
                                           ex.SimpleButton7.PerformClick()
@@ -228,7 +228,7 @@ Public Class ImportJobTests
             frm.Show()
             typed.Enqueue("bob")
             Click(frm, frm.tbExclude, Sub(dlg)
-                                          CType(dlg, frmExcludeLists).cmdSave.PerformClick()
+                                          CType(dlg, frmExcludeLists).cmdAddWord.PerformClick()
                                           CType(dlg, frmExcludeLists).SimpleButton1.PerformClick()
                                       End Sub)
         End Using

@@ -30,8 +30,8 @@ Partial Class frmExcludeLists
         Me.chkUseWordExcludeList = New System.Windows.Forms.CheckBox()
         Me.SimpleButton1 = New DevExpress.XtraEditors.SimpleButton()
         Me.imageCollection2 = New DevExpress.Utils.ImageCollection(Me.components)
-        Me.cmdSave = New DevExpress.XtraEditors.SimpleButton()
-        Me.cmdCancel = New DevExpress.XtraEditors.SimpleButton()
+        Me.cmdAddWord = New DevExpress.XtraEditors.SimpleButton()
+        Me.cmdRemoveWord = New DevExpress.XtraEditors.SimpleButton()
         Me.XtraTabPage3 = New DevExpress.XtraTab.XtraTabPage()
         Me.SimpleButton5 = New DevExpress.XtraEditors.SimpleButton()
         Me.SimpleButton6 = New DevExpress.XtraEditors.SimpleButton()
@@ -69,8 +69,8 @@ Partial Class frmExcludeLists
         Me.XtraTabPage1.Controls.Add(Me.lvWordExcludeList)
         Me.XtraTabPage1.Controls.Add(Me.chkUseWordExcludeList)
         Me.XtraTabPage1.Controls.Add(Me.SimpleButton1)
-        Me.XtraTabPage1.Controls.Add(Me.cmdSave)
-        Me.XtraTabPage1.Controls.Add(Me.cmdCancel)
+        Me.XtraTabPage1.Controls.Add(Me.cmdAddWord)
+        Me.XtraTabPage1.Controls.Add(Me.cmdRemoveWord)
         Me.XtraTabPage1.Name = "XtraTabPage1"
         Me.XtraTabPage1.Size = New System.Drawing.Size(373, 225)
         Me.XtraTabPage1.Text = "Word Exclude List"
@@ -114,26 +114,26 @@ Partial Class frmExcludeLists
         '
         Me.imageCollection2.ImageStream = CType(resources.GetObject("imageCollection2.ImageStream"), DevExpress.Utils.ImageCollectionStreamer)
         '
-        'cmdSave
+        'cmdAddWord
         '
-        Me.cmdSave.ImageIndex = 4
-        Me.cmdSave.ImageList = Me.imageCollection2
-        Me.cmdSave.Location = New System.Drawing.Point(298, 186)
-        Me.cmdSave.Name = "cmdSave"
-        Me.cmdSave.Size = New System.Drawing.Size(64, 30)
-        Me.cmdSave.TabIndex = 75
-        Me.cmdSave.Text = "Add"
+        Me.cmdAddWord.ImageIndex = 4
+        Me.cmdAddWord.ImageList = Me.imageCollection2
+        Me.cmdAddWord.Location = New System.Drawing.Point(298, 186)
+        Me.cmdAddWord.Name = "cmdAddWord"
+        Me.cmdAddWord.Size = New System.Drawing.Size(64, 30)
+        Me.cmdAddWord.TabIndex = 75
+        Me.cmdAddWord.Text = "Add"
         '
-        'cmdCancel
+        'cmdRemoveWord
         '
-        Me.cmdCancel.ImageIndex = 5
-        Me.cmdCancel.ImageList = Me.imageCollection2
-        Me.cmdCancel.Location = New System.Drawing.Point(212, 186)
-        Me.cmdCancel.LookAndFeel.Style = DevExpress.LookAndFeel.LookAndFeelStyle.UltraFlat
-        Me.cmdCancel.Name = "cmdCancel"
-        Me.cmdCancel.Size = New System.Drawing.Size(80, 30)
-        Me.cmdCancel.TabIndex = 74
-        Me.cmdCancel.Text = " Remove"
+        Me.cmdRemoveWord.ImageIndex = 5
+        Me.cmdRemoveWord.ImageList = Me.imageCollection2
+        Me.cmdRemoveWord.Location = New System.Drawing.Point(212, 186)
+        Me.cmdRemoveWord.LookAndFeel.Style = DevExpress.LookAndFeel.LookAndFeelStyle.UltraFlat
+        Me.cmdRemoveWord.Name = "cmdRemoveWord"
+        Me.cmdRemoveWord.Size = New System.Drawing.Size(80, 30)
+        Me.cmdRemoveWord.TabIndex = 74
+        Me.cmdRemoveWord.Text = " Remove"
         '
         'XtraTabPage3
         '
@@ -227,9 +227,9 @@ Partial Class frmExcludeLists
     Friend WithEvents XtraTabControl1 As DevExpress.XtraTab.XtraTabControl
     Friend WithEvents XtraTabPage1 As DevExpress.XtraTab.XtraTabPage
     Friend WithEvents XtraTabPage3 As DevExpress.XtraTab.XtraTabPage
-    Friend WithEvents cmdSave As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdAddWord As DevExpress.XtraEditors.SimpleButton
     Private WithEvents imageCollection2 As DevExpress.Utils.ImageCollection
-    Friend WithEvents cmdCancel As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents cmdRemoveWord As DevExpress.XtraEditors.SimpleButton
     Friend WithEvents lvWordExcludeList As System.Windows.Forms.ListView
     Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
     Friend WithEvents chkUseWordExcludeList As System.Windows.Forms.CheckBox

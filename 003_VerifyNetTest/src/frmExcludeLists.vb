@@ -186,7 +186,7 @@ Public Class frmExcludeLists
     End Sub
 #End Region
 
-    Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
+    Private Sub cmdRemoveWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRemoveWord.Click
         On Error Resume Next
 #Region " Remove Word "
         If Me.lvWordExcludeList.Items.Count = 0 Then
@@ -202,7 +202,7 @@ Public Class frmExcludeLists
 #End Region
     End Sub
 
-    Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+    Private Sub cmdAddWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddWord.Click
         AddExcludeWord()
 
     End Sub
