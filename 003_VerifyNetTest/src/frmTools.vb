@@ -16,7 +16,7 @@ Public Class frmTools
         If Me.Opacity < 0.05 Then blnClose = True : Timer.Enabled = False : Me.Close()
     End Sub
     Private Sub LoadProfileSortAsc(ByVal sSourcefile As String)
-        On Error GoTo L0
+        On Error GoTo ErrorHandler
 
 
         ' Input and output are the same path, so the sorted result overwrites the merged file.
@@ -27,12 +27,12 @@ Public Class frmTools
                         "KEY(Generic,ASC,1,0,0)"
 
         Exit Sub
-L0:
+ErrorHandler:
         MsgBox(Err.Description, MsgBoxStyle.Information)
 
     End Sub
     Private Sub LoadProfileSortAscRemoveDups(ByVal sSourcefile As String)
-        On Error GoTo L0
+        On Error GoTo ErrorHandler
 
         oSortSolutionNET.Profile = "InputFile(" & sSourcefile & ")" & vbNewLine & _
                        "OutputFile(" & sSourcefile & ")" & vbNewLine & "Drives(c:)" & vbNewLine & _
@@ -40,19 +40,19 @@ L0:
                        "KEY(Generic,ASC,1,0,0)FILTER(DUPLICATES,KEYS)" & vbNewLine & "FILTER(DUPLICATES,RECORD)"
 
         Exit Sub
-L0:
+ErrorHandler:
         MsgBox(Err.Description, MsgBoxStyle.Information)
 
     End Sub
     Private Sub LoadProfileRemoveDups(ByVal sSourcefile As String)
-        On Error GoTo L0
+        On Error GoTo ErrorHandler
         oSortSolutionNET.Profile = "InputFile(" & sSourcefile & ")" & vbNewLine & _
                          "OutputFile(" & sSourcefile & ")" & vbNewLine & "Drives(c:)" & vbNewLine & _
                          "FILTER(DUPLICATES,RECORD)"
 
 
         Exit Sub
-L0:
+ErrorHandler:
         MsgBox(Err.Description, MsgBoxStyle.Information)
     End Sub
 
@@ -202,7 +202,7 @@ L0:
     End Sub
 
     Private Sub ProcessFile()
-        On Error GoTo L0
+        On Error GoTo ErrorHandler
         If lvEmailAddressFiles.Items.Count = 0 Then
             MsgBox("Please add address file", MsgBoxStyle.Information)
             Exit Sub
@@ -235,7 +235,7 @@ L0:
         oSortSolutionNET.Sort()
 
         Exit Sub
-L0:
+ErrorHandler:
         tbProcess.Enabled = True
         MsgBox(Err.Description, MsgBoxStyle.Critical, "Processing Error")
     End Sub
