@@ -66,9 +66,6 @@ namespace EASendMail {
         }
     }
 
-    /// <summary>Only named by the program; no asynchronous sending here.</summary>
-    public class SmtpClientAsyncResult { }
-
     public class SmtpServerException : Exception {
         public SmtpServerException(string reply) : base(reply) { }
 
