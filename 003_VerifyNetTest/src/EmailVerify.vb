@@ -234,9 +234,7 @@ Err_Proc:
     Private Sub mSendMail()
         On Error GoTo Err_Proc
 
-        ' Each reply from the server advances this state machine by one step. The literals 1 to 4
-        ' assigned to iCommandID below match the order of SMTPCommands (HeloOK = 1 ... QuitOK =
-        ' 4), so reordering that enum changes which step runs next.
+        ' Each reply from the server advances this state machine by one step.
         Select Case iCommandID
             Case SMTPCommands.ConnectOK
                 oTimer.Enabled = True
@@ -247,7 +245,7 @@ Err_Proc:
                     AddToSessionLog("helo " & msHelo)
                     If mbShowRealTimeServerLog Then RaiseEvent ServerLog(False, "helo " & msHelo)
                     mstrResponse = ""
-                    iCommandID = 1
+                    iCommandID = SMTPCommands.HeloOK
                 Else
                     ErrorCheck()
                 End If
@@ -258,7 +256,7 @@ Err_Proc:
                     If mbShowRealTimeServerLog Then RaiseEvent ServerLog(False, "mail from: <" & msEmailFromAdd & ">")
                     AddToSessionLog("mail from: <" & msEmailFromAdd & ">")
                     mstrResponse = ""
-                    iCommandID = 2
+                    iCommandID = SMTPCommands.MailOK
                 Else
                     ErrorCheck()
                 End If
@@ -269,7 +267,7 @@ Err_Proc:
                     If mbShowRealTimeServerLog Then RaiseEvent ServerLog(False, "rcpt to: <" & msEmailToAdd & ">")
                     AddToSessionLog("rcpt to: <" & msEmailToAdd & ">")
                     mstrResponse = ""
-                    iCommandID = 3
+                    iCommandID = SMTPCommands.RcptOK
                 Else
                     ErrorCheck()
                 End If
@@ -283,7 +281,7 @@ Err_Proc:
                     If mbShowRealTimeServerLog Then RaiseEvent ServerLog(False, "quit")
                     AddToSessionLog("quit")
                     mstrResponse = ""
-                    iCommandID = 4
+                    iCommandID = SMTPCommands.QuitOK
                     ' The address counts as valid only from this 250 reply to RCPT. The success
                     ' event is still held back until the server answers QUIT with 221.
                     mbValidEmail = True
@@ -776,7 +774,7 @@ Err_Proc:
                 oTimer.Enabled = True
                 ' Resetting to ConnectOK makes the next server's 220 greeting restart the sequence
                 ' from helo.
-                iCommandID = 0
+                iCommandID = SMTPCommands.ConnectOK
                 oSMTP.Disconnect()
                 oSMTP.Connect(msMxRecords(miMxRecIndex), miPort)
             End If
