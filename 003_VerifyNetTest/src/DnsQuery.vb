@@ -37,8 +37,7 @@ Public Class DnsQuery
     End Property
     Public Property ResponseTime() As Double
         Get
-            Dim dElapsedTime = mdResponseTime
-            Return dElapsedTime
+            Return mdResponseTime
         End Get
         Set(ByVal value As Double)
             mdResponseTime = value
@@ -250,7 +249,7 @@ Public Class DnsQuery
 
         ToTimer.Interval = 1000
         oUDP_Socket = New Udp_Lib
-        If msQuery = CStr("") Then
+        If msQuery = "" Then
             ToTimer.Enabled = False
             RaiseEvent Finished(msRequestID, "No hostname/address was specified", True)
             Exit Sub
@@ -262,7 +261,7 @@ Public Class DnsQuery
         End If
         Dim bytHeader() As Byte = makeHeader()
         Dim bytQuery() As Byte = makeQuery(msQuery, CType(mQueryType, Integer))
-        Dim bytInfo(CInt(bytHeader.Length + bytQuery.Length - 1)) As Byte
+        Dim bytInfo(bytHeader.Length + bytQuery.Length - 1) As Byte
         Array.Copy(bytHeader, 0, bytInfo, 0, bytHeader.Length)
         Array.Copy(bytQuery, 0, bytInfo, bytHeader.Length, bytQuery.Length)
         ToTimer.Enabled = True
