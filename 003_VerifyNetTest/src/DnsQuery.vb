@@ -398,15 +398,15 @@ Public Class DnsQuery
     Private Function getAnswer(ByRef intLoc As Integer) As IAnswer
         Dim strName As String = getName(intLoc)
         Select Case ToInt(byteData, intLoc)
-            Case CType(15, QueryType)
+            Case QueryType.MX
                 intLoc += 2
                 '  Get MX answer
                 Return getMXAnswer(intLoc, strName)
-            Case CType(2, QueryType)
+            Case QueryType.NS
                 intLoc += 2
                 '  Get NS answer
                 Return getNSAnswer(intLoc, strName)
-            Case CType(1, QueryType)
+            Case QueryType.Host
                 intLoc += 2
                 '  Get Host answer
                 Return getHostAnswer(intLoc, strName)
