@@ -186,8 +186,7 @@ Public Class SDSocket
         ' Characters outside ASCII become '?', while received data is decoded with the system ANSI
         ' code page.
         Dim encoding As New ASCIIEncoding
-        Dim byteData() As Byte = encoding.GetBytes(Data)
-        Return byteData
+        Return encoding.GetBytes(Data)
     End Function
 
     Enum SDSocketErrorType
