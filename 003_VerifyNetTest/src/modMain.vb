@@ -287,7 +287,7 @@ L0:
     ''' </summary>
     Function GetRecordCount(ByVal sFileName As String) As Long
 
-        Dim intFileNum As Long
+        Dim intLineCount As Long
 
         If System.IO.File.Exists(sFileName) = False Then
             GetRecordCount = 0
@@ -299,10 +299,10 @@ L0:
             SR = New System.IO.StreamReader(sFileName, False)
             Do While SR.Peek <> -1
                 SR.ReadLine()
-                intFileNum = intFileNum + 1
+                intLineCount = intLineCount + 1
             Loop
             SR.Close()
-            GetRecordCount = intFileNum
+            GetRecordCount = intLineCount
         Catch oError As Exception
 
         End Try
