@@ -324,7 +324,7 @@ L0:
         lsDnsArray = gp.GetDnsServers()
 
         For i = 0 To lsDnsArray.Count - 1
-            tsTempDNS = lsDnsArray.Item(CInt(i)).ToString
+            tsTempDNS = lsDnsArray.Item(i).ToString
 
             ' Returns the first non-empty server entry, or "" when the list is empty.
             If tsTempDNS <> "" Then
