@@ -37,8 +37,7 @@ Public Class DnsQuery
     End Property
     Public Property ResponseTime() As Double
         Get
-            Dim dElapsedTime = mdResponseTime
-            Return dElapsedTime
+            Return mdResponseTime
         End Get
         Set(ByVal value As Double)
             mdResponseTime = value
@@ -250,7 +249,7 @@ Public Class DnsQuery
 
         ToTimer.Interval = 1000
         oUDP_Socket = New Udp_Lib
-        If msQuery = CStr("") Then
+        If msQuery = "" Then
             ToTimer.Enabled = False
             RaiseEvent Finished(msRequestID, "No hostname/address was specified", True)
             Exit Sub
@@ -262,7 +261,7 @@ Public Class DnsQuery
         End If
         Dim bytHeader() As Byte = makeHeader()
         Dim bytQuery() As Byte = makeQuery(msQuery, CType(mQueryType, Integer))
-        Dim bytInfo(CInt(bytHeader.Length + bytQuery.Length - 1)) As Byte
+        Dim bytInfo(bytHeader.Length + bytQuery.Length - 1) As Byte
         Array.Copy(bytHeader, 0, bytInfo, 0, bytHeader.Length)
         Array.Copy(bytQuery, 0, bytInfo, bytHeader.Length, bytQuery.Length)
         ToTimer.Enabled = True
@@ -399,15 +398,15 @@ Public Class DnsQuery
     Private Function getAnswer(ByRef intLoc As Integer) As IAnswer
         Dim strName As String = getName(intLoc)
         Select Case ToInt(byteData, intLoc)
-            Case CType(15, QueryType)
+            Case QueryType.MX
                 intLoc += 2
                 '  Get MX answer
                 Return getMXAnswer(intLoc, strName)
-            Case CType(2, QueryType)
+            Case QueryType.NS
                 intLoc += 2
                 '  Get NS answer
                 Return getNSAnswer(intLoc, strName)
-            Case CType(1, QueryType)
+            Case QueryType.Host
                 intLoc += 2
                 '  Get Host answer
                 Return getHostAnswer(intLoc, strName)
