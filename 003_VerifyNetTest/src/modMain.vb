@@ -154,7 +154,7 @@ Module modMain
     ''' </summary>
     Public Function IsEMailAddress(ByVal sEmail As String, Optional ByRef sReason As String = "") As Boolean
 
-        On Error GoTo L0
+        On Error GoTo ErrorHandler
 
         Dim tsChar As String
         Dim tsSuffix As String
@@ -229,7 +229,7 @@ Module modMain
         Exit Function
 
 ' Any runtime error lands here and the function returns False.
-L0:
+ErrorHandler:
     End Function
 
     Function GetDnsServer() As String
