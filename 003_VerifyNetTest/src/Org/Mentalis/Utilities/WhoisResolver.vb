@@ -43,7 +43,7 @@ Namespace Org.Mentalis.Utilities
                 sck = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
                 sck.Connect(New IPEndPoint(Dns.Resolve(ext & ".whois-servers.net").AddressList(0), 43))
                 ' A whois request is the bare domain ended by CR LF.
-                sck.Send(Encoding.ASCII.GetBytes(domain & ChrW(13) & ChrW(10)))
+                sck.Send(Encoding.ASCII.GetBytes(domain & vbCrLf))
                 buffer = New Byte(1023) {}
                 Dim recv As Integer = sck.Receive(buffer)
                 ' Reads 1 KB chunks until the server closes the connection and Receive returns 0.
